@@ -1,7 +1,7 @@
 Public Class Dialog1
 
     ''' <summary>
-    ''' Offset used by the drag; it stays (0,0) until something assigns it.
+    ''' Offset used by the drag: the negated point of the last left-button press.
     ''' </summary>
     Private mousePoint As Point
 
@@ -18,6 +18,12 @@ Public Class Dialog1
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
+    End Sub
+
+    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
+            mousePoint = New Point(-e.X, -e.Y)
+        End If
     End Sub
 
     Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove

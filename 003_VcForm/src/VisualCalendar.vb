@@ -693,6 +693,93 @@ Partial Public Class VisualCalendar
     End Sub
 #End Region
 
+#Region "カレンダー表示処理"
+    ''' <summary>
+    ''' Draws the month of Lbl_YYYYMM.Tag and ComboBox1.Text. pIntPicName 1 refreshes the picture's
+    ''' credit name, pIntGrf 2 also shows the background; pIntX and pIntY return today's row and column.
+    ''' </summary>
+    Private Sub Sub_Set_DateDat(ByVal pIntPicName As Integer, ByVal pIntGrf As Integer, ByRef pIntX As Integer, ByRef pIntY As Integer)
+        Dim I As Integer
+        Dim pIntRow As Integer
+        Dim pIntCol As Integer
+        Dim pIntFirst As Integer
+        Dim pIntRest01 As Integer
+        Dim pIntRest02 As Integer
+        Dim pDteDay As Date
+        Dim pStrComment As String
+        Dim pStrIndex As String = ""
+        Dim pStrColor As String
+        Dim pBlnOldHol As Boolean
+        Dim pBlnCurrent As Boolean
+        Dim pObjPara As Class1.grParaSet
+        Dim pStrWeek() As String = {My.Resources.Lbl_Sun, My.Resources.Lbl_Mon, My.Resources.Lbl_Tue, My.Resources.Lbl_Wed, _
+                                    My.Resources.Lbl_Thu, My.Resources.Lbl_Fri, My.Resources.Lbl_Sat}
+        Dim pLblWeek() As Label = {Lbl_01, Lbl_02, Lbl_03, Lbl_04, Lbl_05, Lbl_06, Lbl_07}
+        Dim pExc As Exception
+        Try
+            pObjPara = prVcDb.PpObjPara
+            pObjPara.StrYer = Lbl_YYYYMM.Tag.ToString
+            If pIntPicName = 1 Then prForm01_B.Sub_PicName(prVcDb.PpObjDbConnPara, pObjPara)
+            prVcDb.PpObjPara = pObjPara
+            If pIntGrf = 2 Then Sub_SetGrfCont(prVcDb.PpObjPara.StrBackGrfFileName)
+            With prVcDb.PpObjPara
+                '休日の列(月曜始まり:0=月～6=日、日曜始まり:0=日～6=土)
+                If .StrWeekFarst = "1" Then
+                    pIntRest01 = CInt(Val(.StrDay01)) : pIntRest02 = CInt(Val(.StrDay02))
+                Else
+                    pIntRest01 = CInt(prForm01_B.Fnc_WeekFarst(.StrDay01)) : pIntRest02 = CInt(prForm01_B.Fnc_WeekFarst(.StrDay02))
+                End If
+                '曜日見出し
+                For I = 0 To 6
+                    pLblWeek(I).Text = pStrWeek(If(.StrWeekFarst = "1", (I + 1) Mod 7, I))
+                    Sub_SetControl(I, If(I = pIntRest01, .StrColorSat, If(I = pIntRest02, .StrColorSun, .StrColorWee)))
+                Next I
+                pDteDay = DateSerial(CInt(Lbl_YYYYMM.Tag), CInt(ComboBox1.Text), 1)
+                pBlnCurrent = (pDteDay.Year = Now.Year And pDteDay.Month = Now.Month)
+                If pBlnCurrent Then prObjCalendarIndex = Nothing
+                pIntFirst = If(.StrWeekFarst = "1", prForm01_B.Fnc_WeekDay(Weekday(pDteDay)), Weekday(pDteDay) - 1)
+                For I = 0 To 41
+                    Lbl(I \ 7, I Mod 7).Visible = False
+                    Lbl(I \ 7, I Mod 7).Text = String.Empty
+                    Lbl(I \ 7, I Mod 7).Tag = Nothing
+                    ToolTip1.SetToolTip(Lbl(I \ 7, I Mod 7), "")
+                Next I
+                Lbl_Title01.Text = String.Empty
+                Lbl_Title02.Text = String.Empty
+                For I = 1 To Date.DaysInMonth(pDteDay.Year, pDteDay.Month)
+                    pIntRow = (pIntFirst + I - 1) \ 7
+                    pIntCol = (pIntFirst + I - 1) Mod 7
+                    If pBlnCurrent And I = Now.Day Then
+                        pStrColor = .StrColorToday
+                        pIntX = pIntRow : pIntY = pIntCol
+                    ElseIf pIntCol = pIntRest01 Then
+                        pStrColor = .StrColorSat
+                    ElseIf pIntCol = pIntRest02 Then
+                        pStrColor = .StrColorSun
+                    Else
+                        pStrColor = .StrColorWee
+                    End If
+                    Lbl(pIntRow, pIntCol).Text = CStr(I)
+                    Lbl(pIntRow, pIntCol).Tag = I
+                    Lbl(pIntRow, pIntCol).Visible = True
+                    Lbl(pIntRow, pIntCol).BackColor = Color.FromArgb(.IntColorValue, prVcDb.Fnc_LB_SetColor(pStrColor))
+                    pStrComment = ""
+                    Sub_GetSelectLbl(prVcDb.PpObjDbConnPara.OleConn, I, Lbl(pIntRow, pIntCol), pStrComment, pBlnOldHol, pStrIndex, pBlnCurrent And I = Now.Day)
+                    ToolTip1.SetToolTip(Lbl(pIntRow, pIntCol), pStrComment)
+                    'トピックス(今日・明日)
+                    If pBlnCurrent And I = Now.Day Then Lbl_Title01.Text = pStrComment
+                    If pBlnCurrent And I = Now.Day + 1 Then Lbl_Title02.Text = pStrComment
+                Next I
+                If pBlnCurrent Then prForm01_B.Sub_GetNextMonthOshirase(prVcDb.PpObjDbConnPara, .StrArerm, Now.AddMonths(1).Year.ToString, prObjCalendarIndex)
+                Lbl_Title01.Visible = (.StrTopix = "1")
+                Lbl_Title02.Visible = (.StrTopix = "1")
+            End With
+        Catch pExc
+            prVcDb.Sub_LF_LogOutPut(pExc, "")
+        End Try
+    End Sub
+#End Region
+
 #Region "Sub_SetControl(int, string)"
     ''' <summary>
     ''' pIntDay values 0-6 map to Lbl_01 to Lbl_07. Other values change nothing.

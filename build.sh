@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Builds the four parts and the stand-ins into bin/, then runs all tests under Xvfb.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build tests/Tests.vbproj -nologo -v q
+runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
+cd tests/bin
+xvfb-run -a -s "-screen 0 1280x1024x24" env MONO_IOMAP=all mono "$runner" Tests.dll -noshadow
