@@ -2,6 +2,9 @@
 # Builds the four parts and the stand-ins into bin/, then runs all tests under Xvfb.
 set -euo pipefail
 cd "$(dirname "$0")"
+mkdir -p bin tests/bin
+cc -shared -fPIC -o bin/libwinapi.so stubs/WinApi/winapi.c
+cp bin/libwinapi.so tests/bin/
 dotnet build tests/Tests.vbproj -nologo -v q
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 cd tests/bin
