@@ -6,6 +6,7 @@ mkdir -p bin tests/bin
 cc -shared -fPIC -o bin/libwinapi.so stubs/WinApi/winapi.c
 cp bin/libwinapi.so tests/bin/
 dotnet build tests/Tests.vbproj -nologo -v q
+dotnet build 001_Cls/example/ClsExample.vbproj -nologo -v q
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 cd tests/bin
 xvfb-run -a -s "-screen 0 1280x1024x24" env MONO_IOMAP=all mono "$runner" Tests.dll -noshadow
