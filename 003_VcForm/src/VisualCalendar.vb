@@ -732,7 +732,9 @@ Partial Public Class VisualCalendar
                 '曜日見出し
                 For I = 0 To 6
                     pLblWeek(I).Text = pStrWeek(If(.StrWeekFarst = "1", (I + 1) Mod 7, I))
-                    Sub_SetControl(I, If(I = pIntRest01, .StrColorSat, If(I = pIntRest02, .StrColorSun, .StrColorWee)))
+                    pLblWeek(I).ForeColor = SystemColors.ControlText
+                    If I = pIntRest01 Then Sub_SetControl(I, .StrColorSat)
+                    If I = pIntRest02 Then Sub_SetControl(I, .StrColorSun)
                 Next I
                 pDteDay = DateSerial(CInt(Lbl_YYYYMM.Tag), CInt(ComboBox1.Text), 1)
                 pBlnCurrent = (pDteDay.Year = Now.Year And pDteDay.Month = Now.Month)

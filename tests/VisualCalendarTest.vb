@@ -1,0 +1,95 @@
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>VisualCalendar as My.Application makes it, on a fresh database.</summary>
+Public Class VisualCalendarTest
+    Private Shared Function Start(ByRef Db As TestVcDb) As VcForm.VisualCalendar
+        Dim Form As New VcForm.VisualCalendar()
+        Db = New TestVcDb()
+        TestDb.Field(Form, "prVcDb", Db)
+        TestDb.Field(Form, "prForm01_B", New VcForm.Form01_B(Db))
+        Form.Tag = ""
+        Form.Show()
+        Return Form
+    End Function
+
+    Private Shared Function Cell(ByVal Form As VcForm.VisualCalendar, ByVal Row As Integer, ByVal Col As Integer) As Label
+        Return CType(TestDb.Field(Form, "Lbl"), Label(,))(Row, Col)
+    End Function
+
+    Private Shared Sub Draw(ByVal Form As VcForm.VisualCalendar, ByVal Year As Integer, ByVal Month As String)
+        Form.Lbl_YYYYMM.Tag = Year
+        Form.ComboBox1.Text = Month
+        GetType(VcForm.VisualCalendar).GetMethod("Sub_Set_DateDat", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {0, 0, 0, 0})
+    End Sub
+
+    <Fact>
+    Public Sub MonthGridSundayAndMondayFirstWithEvents()
+        TestDb.NewDataFolder()
+        TestDb.Sql("INSERT INTO DAT_CALENDER (MONTH, DATE, FLG_HLD, DATA, OUT_JKN, FLG_FRI, FLG_JKN, FLG_ULU, FLG_PRV, FLG_DEL) VALUES " &
+                   "('04', '29', '1', '昭和の日', '0', '0', '0', '0', '00', '0'), ('04', '00', '0', 'ごみの日', '0', '0', '23', '0', '00', '0')")
+        Dim Db As TestVcDb = Nothing
+        Dim Form As VcForm.VisualCalendar = Start(Db)
+        Try
+            Assert.Equal({"A003"}, Db.Codes)
+            ' April 2026 begins on a Wednesday and has 30 days.
+            Draw(Form, 2026, "04")
+            Assert.Equal("1", Cell(Form, 0, 3).Text)
+            Assert.False(Cell(Form, 0, 2).Visible)
+            Assert.Equal("30", Cell(Form, 4, 4).Text)
+            Assert.False(Cell(Form, 4, 5).Visible)
+            Assert.Equal("日", Form.Lbl_01.Text)
+            ' The 29th (Wednesday) is a holiday; the week rule "23" is the Tuesday of the second row, the 7th.
+            Assert.Contains("昭和の日", Form.ToolTip1.GetToolTip(Cell(Form, 4, 3)))
+            Assert.Equal(Color.FromArgb(200, Color.LightPink).ToArgb(), Cell(Form, 4, 3).BackColor.ToArgb())
+            Assert.Equal(Color.FromArgb(200, Color.White).ToArgb(), Cell(Form, 4, 2).BackColor.ToArgb())
+            Assert.Contains("ごみの日", Form.ToolTip1.GetToolTip(Cell(Form, 1, 2)))
+            ' Saturday and Sunday columns carry the rest-day colours.
+            Assert.Equal(Color.FromArgb(200, Color.LightSkyBlue).ToArgb(), Cell(Form, 0, 6).BackColor.ToArgb())
+            Assert.Equal(Color.FromArgb(200, Color.LightPink).ToArgb(), Cell(Form, 1, 0).BackColor.ToArgb())
+
+            Dim Para As VcForm.Class1.grParaSet = Db.PpObjPara
+            Para.StrWeekFarst = "1"
+            Db.PpObjPara = Para
+            Draw(Form, 2026, "04")
+            Assert.Equal("1", Cell(Form, 0, 2).Text)
+            Assert.Equal("月", Form.Lbl_01.Text)
+            Assert.Equal(Color.FromArgb(200, Color.LightPink).ToArgb(), Cell(Form, 0, 6).BackColor.ToArgb())
+            Assert.Equal("2026", Db.PpObjPara.StrYer)
+        Finally
+            Form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TodayIsColouredAndItsReminderGathered()
+        TestDb.NewDataFolder()
+        TestDb.Sql("INSERT INTO DAT_CALENDER (MONTH, DATE, FLG_HLD, DATA, OUT_JKN, FLG_FRI, FLG_JKN, FLG_ULU, FLG_PRV, FLG_DEL) VALUES " &
+                   "('" & Format(Now.Month, "00") & "', '" & Format(Now.Day, "00") & "', '0', '会議', '1', '0', '0', '0', '00', '0')")
+        Dim Db As TestVcDb = Nothing
+        Dim Form As VcForm.VisualCalendar = Start(Db)
+        Try
+            Dim Today As Label = CType(TestDb.Field(Form, "Lbl"), Label(,)).Cast(Of Label).First(Function(L) L.Visible And L.Text = CStr(Now.Day))
+            Assert.Equal(Color.FromArgb(200, Color.Gold).ToArgb(), Today.BackColor.ToArgb())
+            Assert.Contains("会議", Form.ToolTip1.GetToolTip(Today))
+            Assert.Equal({1.0}, CType(TestDb.Field(Form, "prObjCalendarIndex"), Double()))
+        Finally
+            Form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClosingSavesThePositionForTheNextStart()
+        TestDb.NewDataFolder()
+        Dim Db As TestVcDb = Nothing
+        Dim Form As VcForm.VisualCalendar = Start(Db)
+        Form.Location = New Point(120, 80)
+        Form.Close()
+        Dim Again As VcForm.VisualCalendar = Start(Db)
+        Try
+            Assert.Equal(New Point(120, 80), Again.Location)
+        Finally
+            Again.Dispose()
+        End Try
+    End Sub
+End Class
