@@ -16,6 +16,7 @@ Namespace System.Data.OleDb
 
         Public Property ConnectionString As String
         Friend Inner As SqliteConnection
+        Friend Pending As OleDbTransaction
 
         Public Sub New()
         End Sub
@@ -76,11 +77,15 @@ Namespace System.Data.OleDb
             Return New OleDbCommand(Nothing, Me)
         End Function
 
+        ' One transaction at a time, as with Jet: SQLite would nest a second one into the first.
         Public Function BeginTransaction() As OleDbTransaction
-            Return New OleDbTransaction(Inner.BeginTransaction())
+            If Pending IsNot Nothing Then Throw New InvalidOperationException("OleDbConnection does not support parallel transactions.")
+            Pending = New OleDbTransaction(Inner.BeginTransaction(), Me)
+            Return Pending
         End Function
 
         Public Sub Close()
+            Pending = Nothing
             If Inner IsNot Nothing Then
                 Inner.Close()
                 Inner.Dispose()
@@ -95,16 +100,20 @@ Namespace System.Data.OleDb
 
     Public Class OleDbTransaction
         Friend Inner As SqliteTransaction
+        Private ReadOnly Owner As OleDbConnection
 
-        Friend Sub New(ByVal Inner As SqliteTransaction)
+        Friend Sub New(ByVal Inner As SqliteTransaction, ByVal Owner As OleDbConnection)
             Me.Inner = Inner
+            Me.Owner = Owner
         End Sub
 
         Public Sub Commit()
+            Owner.Pending = Nothing
             Inner.Commit()
         End Sub
 
         Public Sub Rollback()
+            Owner.Pending = Nothing
             Inner.Rollback()
         End Sub
     End Class
