@@ -111,10 +111,10 @@ Public Class Form01_B
                 Sub_DbOptimiz_Corect(pObjDbConnPara, True)
                 '当月後月以外の行を削除する
                 Sub_DbOptimiz_Corect(pObjDbConnPara, False)
-                ' Compaction runs only when Fnc_LB_ProcessKill returns True, and it uses
-                ' prVcDb.PpObjDbConnPara rather than the connection passed in.
+                ' Compaction runs only when Fnc_LB_ProcessKill returns True. It reconnects into
+                ' the structure passed in, which the caller's ByRef argument then takes back.
                 If prVcDb.Fnc_LB_ProcessKill("Messenger") = True Then
-                    blnRet = prVcDb.Fnc_LD_DbOptimiz(prVcDb.PpObjDbConnPara)
+                    blnRet = prVcDb.Fnc_LD_DbOptimiz(pObjDbConnPara)
                 End If
             Catch ex As Exception
                 prVcDb.Sub_LF_LogOutPut(ex, "")
