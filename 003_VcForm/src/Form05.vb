@@ -1136,8 +1136,9 @@ Public Class Form05
     Private Sub TxtComment_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtComment.TextChanged
         Try
             ' Assigning Text raises TextChanged again. The repeat stops once the filtered text
-            ' equals the current text, because an unchanged value raises no event.
-            TxtComment.Text = prVcDb.Fnc_LB_DelChrCode(TxtComment.Text) '文字型チェック
+            ' equals the current text, because an unchanged value raises no event. An empty text
+            ' comes back as Nothing, which Mono takes as a change every time, so it is made "".
+            TxtComment.Text = prVcDb.Fnc_LB_DelChrCode(TxtComment.Text) & "" '文字型チェック
         Catch ex As Exception
             Call prVcDb.Sub_LF_LogOutPut(ex, "")
         End Try
