@@ -757,7 +757,8 @@ Public Class Form05
                     CtlYMD1.TxtMM.Text = Mid$(.Items(CInt(.Tag)).Text, 6, 2) '月
                     TxtWeek.Text = Strings.Left(.Items(CInt(.Tag)).SubItems(cList06YOUBINO).Text, 1) '帰属文字テキストの値
                     If Strings.Right(.Items(CInt(.Tag)).SubItems(cList06YOUBINO).Text, 1) = "1" Then
-                        CmbWeek.SelectedIndex = 7 ' コンボ 週は毎回の場合 8番目をセット
+                        ' Code "1" is Sunday, the first of the seven items; there is no eighth item.
+                        CmbWeek.SelectedIndex = 0
                     Else
                         CmbWeek.SelectedIndex = CInt(Strings.Right(.Items(CInt(.Tag)).SubItems(cList06YOUBINO).Text, 1)) - 1 ' 帰属文字テキスト2枠 　コンボ選択の値をセット
                     End If
