@@ -33,14 +33,18 @@ Public Class Form05Test
         F.TxtComment.Text = "憲法記念日" : F.CheckBox1.Checked = True
         F.Btn_OK.PerformClick()
         F.Rdb2.Checked = True
-        F.CtlYMD1.TxtMM.Text = "01" : F.TxtWeek.Text = "3" : F.CmbWeek.SelectedIndex = 1
-        F.TxtComment.Text = "成人の日" : F.CheckBox1.Checked = True : F.CheckBox3.Checked = True
+        F.CtlYMD1.TxtMM.Text = "01" : F.TxtWeek.Text = "3" : F.CmbWeek.SelectedIndex = 0
+        F.TxtComment.Text = "第3日曜" : F.CheckBox1.Checked = True : F.CheckBox3.Checked = True
         F.Btn_OK.PerformClick()
-        F.TxtComment.Text = "成人の日"
+        F.TxtComment.Text = "第3日曜"
         F.Btn_OK.PerformClick()
-        Assert.Equal({"A001", "A001", "VCE010"}, Db.Codes)
+        ' A Sunday rule picked from the list and saved again stays a week rule.
+        F.Rdb1.Checked = True
+        F.Lsb_List.Items(0).Selected = True
+        F.Btn_OK.PerformClick()
+        Assert.Equal({"A001", "A001", "VCE010", "A001"}, Db.Codes)
         Assert.Equal("05|03|1|0", TestDb.Sql("SELECT MONTH||'|'||DATE||'|'||FLG_HLD||'|'||FLG_JKN FROM DAT_CALENDER WHERE DATA='憲法記念日'"))
-        Assert.Equal("01|00|1|32|1", TestDb.Sql("SELECT MONTH||'|'||DATE||'|'||FLG_HLD||'|'||FLG_JKN||'|'||FLG_FRI FROM DAT_CALENDER WHERE DATA='成人の日'"))
+        Assert.Equal("01|00|1|31|1", TestDb.Sql("SELECT MONTH||'|'||DATE||'|'||FLG_HLD||'|'||FLG_JKN||'|'||FLG_FRI FROM DAT_CALENDER WHERE DATA='第3日曜'"))
         Assert.Equal(1, F.Lsb_List.Items.Count)
         F.Close()
     End Sub
