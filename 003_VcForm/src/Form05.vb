@@ -757,7 +757,8 @@ Public Class Form05
                     CtlYMD1.TxtMM.Text = Mid$(.Items(CInt(.Tag)).Text, 6, 2) '月
                     TxtWeek.Text = Strings.Left(.Items(CInt(.Tag)).SubItems(cList06YOUBINO).Text, 1) '帰属文字テキストの値
                     If Strings.Right(.Items(CInt(.Tag)).SubItems(cList06YOUBINO).Text, 1) = "1" Then
-                        CmbWeek.SelectedIndex = 7 ' コンボ 週は毎回の場合 8番目をセット
+                        ' Code "1" is Sunday, the first of the seven items; there is no eighth item.
+                        CmbWeek.SelectedIndex = 0
                     Else
                         CmbWeek.SelectedIndex = CInt(Strings.Right(.Items(CInt(.Tag)).SubItems(cList06YOUBINO).Text, 1)) - 1 ' 帰属文字テキスト2枠 　コンボ選択の値をセット
                     End If
@@ -1136,8 +1137,9 @@ Public Class Form05
     Private Sub TxtComment_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtComment.TextChanged
         Try
             ' Assigning Text raises TextChanged again. The repeat stops once the filtered text
-            ' equals the current text, because an unchanged value raises no event.
-            TxtComment.Text = prVcDb.Fnc_LB_DelChrCode(TxtComment.Text) '文字型チェック
+            ' equals the current text, because an unchanged value raises no event. An empty text
+            ' comes back as Nothing, which Mono takes as a change every time, so it is made "".
+            TxtComment.Text = prVcDb.Fnc_LB_DelChrCode(TxtComment.Text) & "" '文字型チェック
         Catch ex As Exception
             Call prVcDb.Sub_LF_LogOutPut(ex, "")
         End Try
