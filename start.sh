@@ -7,5 +7,5 @@ here=$(cd "$(dirname "$0")" && pwd)
 data="${XDG_CONFIG_HOME:-$HOME/.config}/VisualCalendar"
 mkdir -p "$data/grf"
 [ -f "$data/VC_DAT.mdb" ] || sqlite3 "$data/VC_DAT.mdb" < "$here/bin/VC_DAT.sql"
-export MONO_IOMAP=all PATH="$here/stubs/Shell:$PATH" FONTCONFIG_FILE="$here/stubs/Fonts/fonts.conf"
+export LANG=ja_JP.UTF-8 MONO_IOMAP=all PATH="$here/stubs/Shell:$PATH" FONTCONFIG_FILE="$here/stubs/Fonts/fonts.conf"
 exec mono "$here/bin/$1.exe" "${@:2}"

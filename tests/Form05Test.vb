@@ -1,18 +1,7 @@
 Imports Xunit
 
 Public Class Form05Test
-    Implements IDisposable
     Private Db As TestVcDb
-    ' The form reads dates back from their text in the Japanese format, as on a Japanese Windows.
-    Private ReadOnly Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-
-    Public Sub New()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Threading.Thread.CurrentThread.CurrentCulture = Culture
-    End Sub
 
     ' Opens Form05 from the menu's schedule item, as VisualCalendar does, on a fresh database.
     Private Function Open() As VcForm.Form05
