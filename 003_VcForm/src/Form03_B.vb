@@ -77,7 +77,7 @@ Public Class Form03_B
                     ReDim Preserve strFiles(intIndex)   '配列範囲を拡張
                     ' Strips the folder part, leaving a name relative to pStrFolder; for example
                     ' "...\grf\sky.jpg" becomes "sky.jpg".
-                    strFiles(intIndex) = Replace(strFileNames(intCount), pStrFolder, String.Empty)
+                    strFiles(intIndex) = System.IO.Path.GetFileName(strFileNames(intCount))
                 End If
 
             Next

@@ -268,9 +268,9 @@ Partial Public Class VisualCalendar
         Dim strBackGrfFileName As String
         Dim pExc As Exception
         Try
-            ' A name with no ":" is treated as relative to the grf folder under the data path.
-            If InStr(pStrFileName, ":") <= 0 Then
-                strBackGrfFileName = prVcDb.Fnc_LF_GetAppDataPath(False) & "\grf\" & pStrFileName
+            ' A name without a full path is relative to the grf folder under the data path.
+            If Not System.IO.Path.IsPathRooted(pStrFileName) Then
+                strBackGrfFileName = Replace(prVcDb.Fnc_LF_GetAppDataPath(False) & "\grf\" & pStrFileName, "\", System.IO.Path.DirectorySeparatorChar)
             Else
                 strBackGrfFileName = pStrFileName
             End If
