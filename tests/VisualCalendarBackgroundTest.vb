@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 Public Class VisualCalendarBackgroundTest
-    <Fact(Skip:="VisualCalendar can be made only once its layout (VisualCalendar.resx) is on main")>
+    <Fact>
     Public Sub PictureChosenInForm03IsShown()
         Dim Data As String = TestDb.NewDataFolder()
         Using Picture As New Bitmap(40, 30)
@@ -12,7 +12,6 @@ Public Class VisualCalendarBackgroundTest
         Dim Calendar As New VcForm.VisualCalendar()
         Calendar.frLib_DB(Db)
         TestDb.Field(Calendar, "prForm01_B", New VcForm.Form01_B(Db))
-        Calendar.Show()
         ' The menu opens Form03 modally; this timer picks the picture in it and presses OK.
         Dim Pick As New Timer With {.Interval = 100}
         AddHandler Pick.Tick, Sub()
@@ -22,12 +21,15 @@ Public Class VisualCalendarBackgroundTest
                                   Form03.Lsb_List.SelectedItem = "sky.png"
                                   Form03.Btn_OK.PerformClick()
                               End Sub
-        Pick.Start()
-        Calendar.Mnu_BackPaint.PerformClick()
-        Assert.Equal({"A003", "A001"}, Db.Codes)
-        Assert.Equal("sky.png", TestDb.Sql("SELECT FILE_PASS FROM DAT_USER WHERE USER_NAME = '" & Environment.UserName & "'"))
-        Assert.NotNull(Calendar.PictureBox1.Image)
-        ' Closing VisualCalendar would end the application (its Dispose calls Application.Exit).
-        Calendar.Hide()
+        Try
+            Calendar.Show()
+            Pick.Start()
+            Calendar.Mnu_BackPaint.PerformClick()
+            Assert.Equal({"A003", "A001"}, Db.Codes)
+            Assert.Equal("sky.png", TestDb.Sql("SELECT FILE_PASS FROM DAT_USER WHERE USER_NAME = '" & Environment.UserName & "'"))
+            Assert.NotNull(Calendar.PictureBox1.Image)
+        Finally
+            Calendar.Dispose()
+        End Try
     End Sub
 End Class
