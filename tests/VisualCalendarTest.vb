@@ -65,10 +65,14 @@ Public Class VisualCalendarTest
     Public Sub TodayIsColouredAndItsReminderGathered()
         TestDb.NewDataFolder()
         TestDb.Sql("INSERT INTO DAT_CALENDER (MONTH, DATE, FLG_HLD, DATA, OUT_JKN, FLG_FRI, FLG_JKN, FLG_ULU, FLG_PRV, FLG_DEL) VALUES " &
-                   "('" & Format(Now.Month, "00") & "', '" & Format(Now.Day, "00") & "', '0', '会議', '1', '0', '0', '0', '00', '0')")
+                   "('" & Format(Now.Month, "00") & "', '" & Format(Now.Day, "00") & "', '0', '会議', '1', '0', '0', '0', '00', '0'), " &
+                   "('" & Format(Now.Month, "00") & "', '" & Format(Now.Day - 1, "00") & "', '0', '昨日', '1', '0', '0', '0', '00', '0')")
         Dim Db As TestVcDb = Nothing
         Dim Form As VcForm.VisualCalendar = Start(Db)
         Try
+            ' Yesterday's expired reminder is asked about (Q001) and, answered Yes, marked deleted.
+            Assert.Equal({"A003", "Q001"}, Db.Codes)
+            Assert.Equal("1", TestDb.Sql("SELECT FLG_DEL FROM DAT_CALENDER WHERE DATA = '昨日'"))
             Dim Today As Label = CType(TestDb.Field(Form, "Lbl"), Label(,)).Cast(Of Label).First(Function(L) L.Visible And L.Text = CStr(Now.Day))
             Assert.Equal(Color.FromArgb(200, Color.Gold).ToArgb(), Today.BackColor.ToArgb())
             Assert.Contains("会議", Form.ToolTip1.GetToolTip(Today))
