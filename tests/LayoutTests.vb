@@ -1,6 +1,6 @@
 Imports Xunit
 
-''' <summary>Each window is made and shown with the layout from its .resx.</summary>
+''' <summary>VisualCalendar and Dialog1 are made and shown with the layout from their .resx (Form07 in MessengerTest).</summary>
 Public Class LayoutTests
     <Fact>
     Public Sub VisualCalendarOpensWithTheMonthsInComboBox1()
@@ -24,17 +24,5 @@ Public Class LayoutTests
             Assert.Equal("Visual Calendar", Form.Lbl_Title02.Text)
             Form.Close()
         End Using
-    End Sub
-
-    <Fact>
-    Public Sub Form07OpensWithItsTwoTabs()
-        TestDb.NewDataFolder()
-        Messenger.Mdl_Main.grObjCalendarIndex = Split("VisualCalendar|0", "|")
-        Dim Form As New Messenger.Form07()
-        Form.frLib_DB(New Cls.Lib_DB())
-        Form.Show()
-        Assert.Equal(New Size(322, 156), Form.Lbl_Title01.Size)
-        Assert.Equal("その他", Form.TabPage2.Text)
-        Form.Close()
     End Sub
 End Class

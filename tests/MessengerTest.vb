@@ -17,6 +17,9 @@ Public Class MessengerTest
             Assert.Equal("会議" & vbCrLf, Form.Lbl_Title01.Text)
             Assert.Equal("歯医者" & vbCrLf, Form.Lbl_Title02.Text)
             Assert.Equal(0, Form.TabControl1.SelectedIndex)
+            ' Laid out from Form07.resx.
+            Assert.Equal(New Size(322, 156), Form.Lbl_Title01.Size)
+            Assert.Equal("その他", Form.TabPage2.Text)
         Finally
             Form.Dispose()
         End Try

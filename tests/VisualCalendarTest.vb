@@ -6,7 +6,7 @@ Public Class VisualCalendarTest
     Private Shared Function Start(ByRef Db As TestVcDb) As VcForm.VisualCalendar
         Dim Form As New VcForm.VisualCalendar()
         Db = New TestVcDb()
-        TestDb.Field(Form, "prVcDb", Db)
+        Form.frLib_DB(Db)
         TestDb.Field(Form, "prForm01_B", New VcForm.Form01_B(Db))
         Form.Tag = ""
         Form.Show()
