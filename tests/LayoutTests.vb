@@ -14,6 +14,7 @@ Public Class LayoutTests
         Assert.Equal({"01", "02", "03", "04", "05", "06", "07", "08", "09", "10", "11", "12"}, Form.ComboBox1.Items.Cast(Of String)())
         Assert.Equal(Now.Month - 1, Form.ComboBox1.SelectedIndex)
         Form.Close()
+        TestDb.TakeQuits()
     End Sub
 
     <Fact>

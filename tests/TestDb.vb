@@ -36,6 +36,22 @@ Public Module TestDb
         End Using
     End Function
 
+    ''' <summary>
+    ''' Called after a VisualCalendar is closed or disposed. Its Dispose ends with Application.Exit,
+    ''' whose quit messages come back through the X server a little later and would end the next
+    ''' dialog's loop at once. A call posted after them runs once they have all been taken here.
+    ''' </summary>
+    Public Sub TakeQuits()
+        Dim Taken As Boolean
+        Using Anchor As New Control()
+            Anchor.CreateControl()
+            Anchor.BeginInvoke(New MethodInvoker(Sub() Taken = True))
+            Do Until Taken
+                Application.DoEvents()
+            Loop
+        End Using
+    End Sub
+
     ''' <summary>A private field of a form or class, read or (with a value) replaced.</summary>
     Public Function Field(ByVal Target As Object, ByVal Name As String, Optional ByVal Value As Object = Nothing) As Object
         Dim Info As FieldInfo = Target.GetType().GetField(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)

@@ -29,7 +29,9 @@ Public Class VisualCalendarBackgroundTest
             Assert.Equal("sky.png", TestDb.Sql("SELECT FILE_PASS FROM DAT_USER WHERE USER_NAME = '" & Environment.UserName & "'"))
             Assert.NotNull(Calendar.PictureBox1.Image)
         Finally
+            Pick.Dispose()
             Calendar.Dispose()
+            TestDb.TakeQuits()
         End Try
     End Sub
 End Class

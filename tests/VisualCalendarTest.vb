@@ -58,6 +58,7 @@ Public Class VisualCalendarTest
             Assert.Equal("2026", Db.PpObjPara.StrYer)
         Finally
             Form.Dispose()
+            TestDb.TakeQuits()
         End Try
     End Sub
 
@@ -79,6 +80,7 @@ Public Class VisualCalendarTest
             Assert.Equal({1.0}, CType(TestDb.Field(Form, "prObjCalendarIndex"), Double()))
         Finally
             Form.Dispose()
+            TestDb.TakeQuits()
         End Try
     End Sub
 
@@ -94,6 +96,7 @@ Public Class VisualCalendarTest
             Assert.Equal(New Point(120, 80), Again.Location)
         Finally
             Again.Dispose()
+            TestDb.TakeQuits()
         End Try
     End Sub
 End Class
