@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Runtime.InteropServices
 Imports Xunit
 
 ''' <summary>VisualCalendar as My.Application makes it, on a fresh database.</summary>
@@ -78,6 +79,57 @@ Public Class VisualCalendarTest
             Assert.Equal(Color.FromArgb(200, Color.Gold).ToArgb(), Today.BackColor.ToArgb())
             Assert.Contains("会議", Form.ToolTip1.GetToolTip(Today))
             Assert.Equal({1.0}, CType(TestDb.Field(Form, "prObjCalendarIndex"), Double()))
+        Finally
+            Form.Dispose()
+            TestDb.TakeQuits()
+        End Try
+    End Sub
+
+    <DllImport("libX11.so.6")>
+    Private Shared Function XOpenDisplay(ByVal Name As IntPtr) As IntPtr
+    End Function
+    <DllImport("libX11.so.6")>
+    Private Shared Function XQueryTree(ByVal Display As IntPtr, ByVal Window As IntPtr, ByRef Root As IntPtr, ByRef Parent As IntPtr, ByRef Children As IntPtr, ByRef Count As Integer) As Integer
+    End Function
+
+    ''' <summary>How many X windows the window of Handle holds, as the X server has them.</summary>
+    Private Shared Function XChildren(ByVal Handle As IntPtr) As Integer
+        Dim Root, Parent, Children As IntPtr
+        Dim Count As Integer
+        XQueryTree(XOpenDisplay(IntPtr.Zero), Handle, Root, Parent, Children, Count)
+        Return Count
+    End Function
+
+    ''' <summary>Lets the window manager answer until Done holds, for at most three seconds.</summary>
+    Private Shared Sub WaitFor(ByVal Done As Func(Of Boolean))
+        Dim Clock As Stopwatch = Stopwatch.StartNew()
+        Do Until Done() Or Clock.ElapsedMilliseconds > 3000
+            Application.DoEvents()
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub TrayIconBringsTheMinimisedWindowBack()
+        TestDb.NewDataFolder()
+        Dim Db As TestVcDb = Nothing
+        Dim Form As VcForm.VisualCalendar = Start(Db)
+        Try
+            Dim Icon As NotifyIcon = Db.PpObjPara.ObjNotifyIcon
+            Dim Cells As Integer = Form.PictureBox1.Controls.Count
+            Dim Windows As Integer() = {XChildren(Form.Handle), XChildren(Form.PictureBox1.Handle)}
+            For Each Back As Action(Of Object, EventArgs) In New Action(Of Object, EventArgs)() {AddressOf Form.NotifyIcon1_MouseClick, AddressOf Form.NotifyIcon1_MouseDoubleClick}
+                Form.WindowState = FormWindowState.Minimized
+                WaitFor(Function() Not Form.ShowInTaskbar)
+                Assert.False(Form.ShowInTaskbar)
+                Back(Icon, EventArgs.Empty)
+                WaitFor(Function() Form.WindowState = FormWindowState.Normal)
+                Assert.Equal(FormWindowState.Normal, Form.WindowState)
+                Assert.True(Form.ShowInTaskbar)
+                ' Load ran once: the same tray icon and cells, and no window of an earlier handle left over the controls.
+                Assert.Same(Icon, Db.PpObjPara.ObjNotifyIcon)
+                Assert.Equal(Cells, Form.PictureBox1.Controls.Count)
+                Assert.Equal(Windows, {XChildren(Form.Handle), XChildren(Form.PictureBox1.Handle)})
+            Next
         Finally
             Form.Dispose()
             TestDb.TakeQuits()

@@ -63,6 +63,8 @@ Partial Public Class VisualCalendar
         Dim vIntY As Integer
         Dim pObjPara As Class1.grParaSet
         Dim pExc As Exception
+        ' Mono raises Load again when ShowInTaskbar recreates the handle; the cells are made once.
+        If Lbl(0, 0) IsNot Nothing Then Exit Sub
         Try
             vIntX = 0
             vIntY = 0
@@ -213,8 +215,23 @@ Partial Public Class VisualCalendar
         ' Hiding from the taskbar leaves the tray icon as the way back.
         If Me.WindowState = FormWindowState.Minimized Then
             WindowState = System.Windows.Forms.FormWindowState.Minimized
-            ShowInTaskbar = False
+            Sub_SetShowInTaskbar(False)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Mono recreates the window for ShowInTaskbar and moves the old windows of the visible controls
+    ''' into the new one, where they stay over the new controls. The controls are hidden meanwhile.
+    ''' </summary>
+    Private Sub Sub_SetShowInTaskbar(ByVal pBlnShow As Boolean)
+        Dim pCtl As Control
+        For Each pCtl In Controls
+            pCtl.Visible = False
+        Next
+        ShowInTaskbar = pBlnShow
+        For Each pCtl In Controls
+            pCtl.Visible = True
+        Next
     End Sub
 
 #Region "年が変わるボタン処理"
@@ -850,7 +867,7 @@ Partial Public Class VisualCalendar
         Try
             '通常にもどす。
             prBlnFormMin = True
-            ShowInTaskbar = True
+            Sub_SetShowInTaskbar(True)
             WindowState = FormWindowState.Normal
         Catch pExc
             prVcDb.Sub_LF_LogOutPut(pExc, "")
@@ -864,7 +881,7 @@ Partial Public Class VisualCalendar
             ' windows.
             TopMost = True
             TopMost = False
-            ShowInTaskbar = True
+            Sub_SetShowInTaskbar(True)
             WindowState = FormWindowState.Normal
         Catch pExc
             prVcDb.Sub_LF_LogOutPut(pExc, "")
