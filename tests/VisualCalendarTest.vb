@@ -100,6 +100,17 @@ Public Class VisualCalendarTest
         Return Count
     End Function
 
+    <DllImport("libX11.so.6")>
+    Private Shared Function XGetWindowAttributes(ByVal Display As IntPtr, ByVal Window As IntPtr, ByVal Attributes As Byte()) As Integer
+    End Function
+
+    ''' <summary>Whether the window of Handle is on the screen: map_state (at byte 92 of XWindowAttributes) is IsViewable.</summary>
+    Private Shared Function XViewable(ByVal Handle As IntPtr) As Boolean
+        Dim Attributes(255) As Byte
+        XGetWindowAttributes(XOpenDisplay(IntPtr.Zero), Handle, Attributes)
+        Return BitConverter.ToInt32(Attributes, 92) = 2
+    End Function
+
     ''' <summary>Lets the window manager answer until Done holds, for at most three seconds.</summary>
     Private Shared Sub WaitFor(ByVal Done As Func(Of Boolean))
         Dim Clock As Stopwatch = Stopwatch.StartNew()
@@ -131,6 +142,31 @@ Public Class VisualCalendarTest
                 Assert.Equal(Windows, {XChildren(Form.Handle), XChildren(Form.PictureBox1.Handle)})
             Next
         Finally
+            Form.Dispose()
+            TestDb.TakeQuits()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StartInTheTrayAndComeBackThroughTheTrayIcon()
+        TestDb.NewDataFolder()
+        ' TREI 1, which a close with the window's left edge off the screen saves, starts in the tray.
+        TestDb.Sql("UPDATE DAT_USER SET TREI = '1'")
+        Dim Db As TestVcDb = Nothing
+        Dim Form As VcForm.VisualCalendar = Start(Db)
+        Try
+            WaitFor(Function() Not Form.ShowInTaskbar)
+            Assert.False(Form.ShowInTaskbar)
+            Assert.False(XViewable(Form.Handle))
+            Form.NotifyIcon1_MouseClick(Db.PpObjPara.ObjNotifyIcon, EventArgs.Empty)
+            WaitFor(Function() XViewable(Form.Handle))
+            Assert.True(XViewable(Form.Handle))
+            Assert.Equal(FormWindowState.Normal, Form.WindowState)
+            Assert.True(Form.ShowInTaskbar)
+        Finally
+            ' As the form's own close does: Mono's NotifyIcon is not added to the form's components, and
+            ' left to its finalizer it would close the balloon shown in the tray after the display is gone.
+            Db.PpObjPara.ObjNotifyIcon.Dispose()
             Form.Dispose()
             TestDb.TakeQuits()
         End Try

@@ -21,6 +21,12 @@ Partial Public Class VisualCalendar
     ''' True once the reminder window has been launched for the current day.
     ''' </summary>
     Private prBlnOshirase As Boolean
+    ''' <summary>
+    ''' True once Shown is raised. Mono applies a WindowState set in Load (the start in the tray) to the
+    ''' window only when it is set after Shown, and a window it recreates for ShowInTaskbar before then
+    ''' may never be mapped. The tray is therefore entered after Shown.
+    ''' </summary>
+    Private prBlnShown As Boolean
 
 #Region "Windows フォーム デザイナで生成されたコード "
     'VbをフォームLoadタイミングでは取れない
@@ -154,6 +160,14 @@ Partial Public Class VisualCalendar
         End Try
     End Sub
 
+    Private Sub VisualCalendar_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
+        prBlnShown = True
+        If WindowState = FormWindowState.Minimized Then BeginInvoke(New MethodInvoker(AddressOf Sub_Minimize))
+    End Sub
+    Private Sub Sub_Minimize()
+        WindowState = FormWindowState.Minimized
+        Form01_Resize(Me, EventArgs.Empty)
+    End Sub
 #End Region
 
 #Region "終了処理"
@@ -213,7 +227,7 @@ Partial Public Class VisualCalendar
     End Sub
     Private Sub Form01_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Resize
         ' Hiding from the taskbar leaves the tray icon as the way back.
-        If Me.WindowState = FormWindowState.Minimized Then
+        If Me.WindowState = FormWindowState.Minimized And prBlnShown Then
             WindowState = System.Windows.Forms.FormWindowState.Minimized
             Sub_SetShowInTaskbar(False)
         End If
