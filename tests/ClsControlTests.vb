@@ -19,6 +19,7 @@ Public Class ClsControlTests
 
     <Theory>
     <InlineData(2, "5", "5.00")>
+    <InlineData(2, ".5", "0.50")>
     <InlineData(3, "1234567", "1,234,567")>
     Public Sub TextBoxFormatsOnLeaving(ByVal Kind As Integer, ByVal Typed As String, ByVal Shown As String)
         Using Form As New Form(), Box As New Cls.CmpTextBox With {.InputCheckValue = Kind}, Other As New TextBox()

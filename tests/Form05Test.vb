@@ -25,6 +25,8 @@ Public Class Form05Test
         F.CtlYMD1.TxtMM.Text = "01" : F.TxtWeek.Text = "3" : F.CmbWeek.SelectedIndex = 0
         F.TxtComment.Text = "第3日曜" : F.CheckBox1.Checked = True : F.CheckBox3.Checked = True
         F.Btn_OK.PerformClick()
+        ' The list read back sets the substitute box from the row, not the reminder box.
+        Assert.False(F.CheckBox2.Checked)
         F.TxtComment.Text = "第3日曜"
         F.Btn_OK.PerformClick()
         ' A Sunday rule picked from the list and saved again stays a week rule.
@@ -35,6 +37,11 @@ Public Class Form05Test
         Assert.Equal("05|03|1|0", TestDb.Sql("SELECT MONTH||'|'||DATE||'|'||FLG_HLD||'|'||FLG_JKN FROM DAT_CALENDER WHERE DATA='憲法記念日'"))
         Assert.Equal("01|00|1|31|1", TestDb.Sql("SELECT MONTH||'|'||DATE||'|'||FLG_HLD||'|'||FLG_JKN||'|'||FLG_FRI FROM DAT_CALENDER WHERE DATA='第3日曜'"))
         Assert.Equal(1, F.Lsb_List.Items.Count)
+        ' A week rule whose month is cleared is refused, not saved without it.
+        F.Lsb_List.Items(0).Selected = True
+        F.CtlYMD1.TxtMM.Text = ""
+        F.Btn_OK.PerformClick()
+        Assert.Equal("01", TestDb.Sql("SELECT MONTH FROM DAT_CALENDER WHERE DATA='第3日曜'"))
         F.Close()
     End Sub
 

@@ -25,6 +25,9 @@ Public Class LibDbTest
         Dim Para As Cls.Lib_DB.grObjDbConn_Para = Db.PpObjDbConnPara
         Assert.False(Db.Fnc_LD_UpdateAny(Para, {Db.Fnc_SQLInportMemo("2024,01,02,memo,,,,,,,0"), Db.Fnc_SQLDeleteTable("DAT_NONE")}))
         Assert.Equal(0, Db.Fnc_LD_GetRecodeCount(Para, "DAT_MEMO"))
+        ' An empty array leaves no transaction open behind it.
+        Assert.False(Db.Fnc_LD_UpdateAny(Para, {}))
+        Assert.True(Db.Fnc_LD_Update(Para, Db.Fnc_SQLInportMemo("2024,01,02,memo,,,,,,,0")))
     End Sub
 
     <Fact>

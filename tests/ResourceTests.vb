@@ -8,7 +8,6 @@ Public Class ResourceTests
 
         Dim Name As String = "ResourceTests" & Guid.NewGuid().ToString("N")
         Dim Folder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), Name)
-        IO.Directory.CreateDirectory(Folder)
         Try
             Dim Db As New Cls.Lib_DB()
             Db.grStrApricationName = Name

@@ -40,11 +40,11 @@ Public Class VisualCalendarTest
             Assert.Equal("30", Cell(Form, 4, 4).Text)
             Assert.False(Cell(Form, 4, 5).Visible)
             Assert.Equal("日", Form.Lbl_01.Text)
-            ' The 29th (Wednesday) is a holiday; the week rule "23" is the Tuesday of the second row, the 7th.
+            ' The 29th (Wednesday) is a holiday; the week rule "23" is the second Tuesday, the 14th.
             Assert.Contains("昭和の日", Form.ToolTip1.GetToolTip(Cell(Form, 4, 3)))
             Assert.Equal(Color.FromArgb(200, Color.LightPink).ToArgb(), Cell(Form, 4, 3).BackColor.ToArgb())
             Assert.Equal(Color.FromArgb(200, Color.White).ToArgb(), Cell(Form, 4, 2).BackColor.ToArgb())
-            Assert.Contains("ごみの日", Form.ToolTip1.GetToolTip(Cell(Form, 1, 2)))
+            Assert.Contains("ごみの日", Form.ToolTip1.GetToolTip(Cell(Form, 2, 2)))
             ' Saturday and Sunday columns carry the rest-day colours.
             Assert.Equal(Color.FromArgb(200, Color.LightSkyBlue).ToArgb(), Cell(Form, 0, 6).BackColor.ToArgb())
             Assert.Equal(Color.FromArgb(200, Color.LightPink).ToArgb(), Cell(Form, 1, 0).BackColor.ToArgb())
@@ -68,7 +68,7 @@ Public Class VisualCalendarTest
         TestDb.NewDataFolder()
         TestDb.Sql("INSERT INTO DAT_CALENDER (MONTH, DATE, FLG_HLD, DATA, OUT_JKN, FLG_FRI, FLG_JKN, FLG_ULU, FLG_PRV, FLG_DEL) VALUES " &
                    "('" & Format(Now.Month, "00") & "', '" & Format(Now.Day, "00") & "', '0', '会議', '1', '0', '0', '0', '00', '0'), " &
-                   "('" & Format(Now.Month, "00") & "', '" & Format(Now.Day - 1, "00") & "', '0', '昨日', '1', '0', '0', '0', '00', '0')")
+                   "('" & Format(Now.AddDays(-1).Month, "00") & "', '" & Format(Now.AddDays(-1).Day, "00") & "', '0', '昨日', '1', '0', '0', '0', '00', '0')")
         Dim Db As TestVcDb = Nothing
         Dim Form As VcForm.VisualCalendar = Start(Db)
         Try
@@ -79,6 +79,11 @@ Public Class VisualCalendarTest
             Assert.Equal(Color.FromArgb(200, Color.Gold).ToArgb(), Today.BackColor.ToArgb())
             Assert.Contains("会議", Form.ToolTip1.GetToolTip(Today))
             Assert.Equal({1.0}, CType(TestDb.Field(Form, "prObjCalendarIndex"), Double()))
+            ' The first tick on a new day, here after a missed midnight, moves a grid of last year's month on to this year.
+            Draw(Form, Now.Year - 1, Format(Now.Month, "00"))
+            TestDb.Field(Form, "prDteToday", Now.Date.AddDays(-1))
+            GetType(VcForm.VisualCalendar).GetMethod("Timer1_Tick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {Nothing, EventArgs.Empty})
+            Assert.Equal(CStr(Now.Year), Db.PpObjPara.StrYer)
         Finally
             Form.Dispose()
             TestDb.TakeQuits()

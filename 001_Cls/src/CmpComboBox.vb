@@ -167,6 +167,7 @@ Public Class CmpComboBox
         End Sub
 
         Private Sub OnHandleDestroyed(ByVal sender As Object, ByVal args As EventArgs)
+            RemoveHandler Me._parentComboBox.HandleDestroyed, AddressOf Me.OnHandleDestroyed
             Me.ReleaseHandle()
         End Sub
 

@@ -115,11 +115,12 @@ Public Class CmpTextBox
                         End Select
                     Else
                         ' With a point, only text of up to three characters is padded: ".5"
-                        ' becomes "0.05", "5." becomes "5.00", "5.5" becomes "5.50", "12." becomes
+                        ' becomes "0.50", "5." becomes "5.00", "5.5" becomes "5.50", "12." becomes
                         ' "12.0". A lone "." makes CInt throw, which is logged.
                         If Len(Me.Text) <= 3 Then
                             Select Case intReturn
                                 Case 1
+                                    If Len(Me.Text) = 2 Then Me.Text = Me.Text & "0"
                                     Me.Text = "0." & Format(CInt(Mid(Me.Text, 2)), "00")
 
                                 Case 2

@@ -162,9 +162,10 @@ Public Class Lib_Base
         Try
             Dim wrkStr As String
 
-            ' Only tab and CR are removed. LF stays, so CRLF becomes LF.
+            ' Tab, CR and LF are removed.
             wrkStr = Strings.Replace(pObjValue.ToString, vbTab, "")
             wrkStr = Strings.Replace(wrkStr, vbCr, "")
+            wrkStr = Strings.Replace(wrkStr, vbLf, "")
             乳Str = wrkStr
 
         Catch exp As Exception
@@ -653,8 +654,7 @@ Public Class Lib_Base
             Dim intTmp As Integer
 
             ' intTmp is the offset from the 1st to the requested weekday inside the Sunday-started
-            ' week that holds the 1st. It can be negative, so weeks count calendar rows, not the
-            ' nth occurrence of a weekday.
+            ' week that holds the 1st. It is negative when that weekday comes before the 1st.
             Select Case pIntWeekNum
                 Case 1
                     intTmp = 0 - CInt(dtmCurrentDay.DayOfWeek)
@@ -676,13 +676,13 @@ Public Class Lib_Base
                     Exit Try
             End Select
 
-            ' DayOfWeek runs from Sunday (0) to Saturday (6).
-            If CInt(dtmCurrentDay.DayOfWeek) > 6 Then WeekDay += 1
+            ' DayOfWeek runs from Sunday (0) to Saturday (6). When the requested weekday comes before
+            ' the 1st's, its first occurrence is in the next week, so one more week is added.
+            If CInt(dtmCurrentDay.DayOfWeek) > pIntWeekNum - 1 Then WeekDay += 1
 
             ' Adds whole weeks to the offset. If the 1st is a Wednesday (DayOfWeek 3) and
             ' pIntWeekNum is 2 (Monday), intTmp is 1 - 3 = -2. With pIntWeekDay 1 the result is
-            ' two days before the 1st, in the previous month. With pIntWeekDay 2 it is -2 + 7 = 5
-            ' days after the 1st, which is the 6th.
+            ' -2 + 7 = 5 days after the 1st, which is the 6th, the first Monday.
             intTmp = ((WeekDay - 1) * 7) + intTmp
 
             Fnc_LB_GetWeekToDate = dtmCurrentDay.AddDays(intTmp)
@@ -785,7 +785,9 @@ Public Class Lib_Base
 
                 ' The region clips the label to the glyph shapes, and the BackColor fill shows
                 ' through them. The text is cleared so it is not drawn again on top.
+                Dim OldRegion As Region = .Region
                 .Region = New Region(gp)
+                If OldRegion IsNot Nothing Then OldRegion.Dispose()
                 .BackColor = .ForeColor
                 .Text = Nothing
 
@@ -795,6 +797,8 @@ Public Class Lib_Base
         Catch exp As Exception
             Call Sub_LF_LogOutPut(exp)
 
+        Finally
+            gp.Dispose()
         End Try
 
     End Sub

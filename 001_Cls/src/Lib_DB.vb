@@ -321,6 +321,7 @@ Partial Public Class Lib_DB
                 End If
             Catch ex As Exception
                 Sub_LF_LogOutPut(ex, pStrSQL)
+                ObjComm.Transaction.Rollback()
                 Exit Function
             Finally
                 If Not ObjComm Is Nothing Then
@@ -353,7 +354,7 @@ Partial Public Class Lib_DB
             Try
                 ' All statements share one transaction. The commit happens only after the last one
                 ' succeeds, and the first failure rolls back everything before it. An empty array
-                ' runs nothing and returns False.
+                ' runs nothing, rolls the transaction back and returns False.
                 For IntSqlCtr = 0 To UBound(pStrSQL)
                     If Fnc_LD_DbExecute(pStrSQL(IntSqlCtr), ObjComm) Then
                         If IntSqlCtr = UBound(pStrSQL) Then
@@ -365,10 +366,12 @@ Partial Public Class Lib_DB
                         Exit Function
                     End If
                 Next
+                If UBound(pStrSQL) < 0 Then ObjComm.Transaction.Rollback()
             Catch ex As Exception
                 ' IntSqlCtr still holds the index of the statement that threw, so that statement
                 ' is the one logged.
                 Sub_LF_LogOutPut(ex, pStrSQL(IntSqlCtr))
+                ObjComm.Transaction.Rollback()
             Finally
                 If Not ObjComm Is Nothing Then
                     ObjComm.Dispose()
@@ -600,14 +603,14 @@ Partial Public Class Lib_DB
                     StrSQL = "ALTER DATABASE PASSWORD " + pObjDbConnPara.StrMdbPassword + " NULL"
                 Else
                     StrSQL = "ALTER DATABASE PASSWORD NULL " + pObjDbConnPara.StrMdbPassword
-                    ' The field is cleared before the statement runs, so it is Nothing even if the
-                    ' statement then fails, and later connections leave out the password clause.
-                    pObjDbConnPara.StrMdbPassword = Nothing
                 End If
                 ObjComm = New OleDbCommand(StrSQL, ObjConn)
                 Using ObjComm
                     ObjComm.ExecuteNonQuery()
                 End Using
+                ' The field is cleared only once the password is gone, so later connections then
+                ' leave out the password clause.
+                If pBlnDelete Then pObjDbConnPara.StrMdbPassword = Nothing
                 ObjConn.Close()
                 Fnc_LD_AddPassword = True
 

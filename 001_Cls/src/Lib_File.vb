@@ -205,6 +205,8 @@ Public Class Lib_File
         strLogMessage += "**************************************************" + vbNewLine
 
         '追加モードで開く
+        ' The data folder is made first when it is missing, so the log can always be opened.
+        Directory.CreateDirectory(Fnc_LF_GetAppDataPath())
         If grStrOutLogFileName = Nothing Then
             ' Append mode creates the file when it is missing and adds to it otherwise.
             FileOpen(intFileNumber, Fnc_LF_GetAppDataPath() + "\ERR_LOG.txt", OpenMode.Append)

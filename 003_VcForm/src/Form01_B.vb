@@ -87,11 +87,11 @@ Public Class Form01_B
 
 
     Public Function Fnc_IventMessageCount(ByVal pObjDbConnPara As Lib_DB.grObjDbConn_Para) As Double
-        ' The day is yesterday's day number in two digits, for example "14" on the 15th, matched
-        ' within the current month.
+        ' The month and day are yesterday's in two digits, for example "14" on the 15th, and the
+        ' previous month's last day on the 1st.
         Fnc_IventMessageCount = prVcDb.Fnc_LD_GetRecodeCount(pObjDbConnPara, _
-            "DAT_CALENDER WHERE MONTH = " & prVcDb.Fnc_LD_IsNull_SQL(Format(Now.Month, "00")) & _
-            " AND DATE = " & prVcDb.Fnc_LD_IsNull_SQL(Format(Now.Day - 1, "00")) & " AND OUT_JKN = '1' AND FLG_DEL= '0'")
+            "DAT_CALENDER WHERE MONTH = " & prVcDb.Fnc_LD_IsNull_SQL(Format(Now.AddDays(-1).Month, "00")) & _
+            " AND DATE = " & prVcDb.Fnc_LD_IsNull_SQL(Format(Now.AddDays(-1).Day, "00")) & " AND OUT_JKN = '1' AND FLG_DEL= '0'")
     End Function
 
     Public Function Fnc_MaxRecodeCountChek(ByVal pObjDbConnPara As Lib_DB.grObjDbConn_Para, ByVal pStrDbName As String) As Boolean
@@ -150,6 +150,7 @@ Public Class Form01_B
             oleCmd = Nothing
         Catch ex As Exception
             prVcDb.Sub_LF_LogOutPut(ex, "")
+            If Not (oleCmd Is Nothing) Then oleCmd.Transaction.Rollback()
         Finally
             If Not (oleCmd Is Nothing) Then
                 oleCmd.Dispose()
@@ -209,7 +210,7 @@ Public Class Form01_B
             While oleReader.Read()
                 With Fnc_PicName
                     ' With several rows the last C_NAME wins. With none the result stays "".
-                    Fnc_PicName = oleReader("C_NAME")
+                    Fnc_PicName = prVcDb.Fnc_LD_NullToStrSQL(oleReader("C_NAME"))
                 End With
             End While
             oleReader.Close()

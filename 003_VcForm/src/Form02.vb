@@ -59,8 +59,8 @@ Public Class Form02
     '------------------------------------------------------------------------------------------------------------
     Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
-            ' Errors here are only logged, so the dialog still opens with whatever was set before
-            ' the failure.
+            ' Errors here are logged, and the dialog still opens with whatever was set before the
+            ' failure, but with OK disabled so the stored memo can't be saved over.
             prForm02_B = New Form02_B(prVcDb)
             '--------------------------------------------------------
             '　項目名称セット
@@ -81,6 +81,7 @@ Public Class Form02
             Me.Rtb_Memo.Text = prForm02_B.Fnc_GetMemo(prVcDb.PpObjDbConnPara, prStrDoublClickDate)
         Catch ex As Exception
             prVcDb.Sub_LF_LogOutPut(ex, "")
+            Me.Btn_Ok.Enabled = False
         End Try
 
     End Sub
@@ -180,15 +181,17 @@ Public Class Form02
 
             '対象の文字数を数える
             intNowMojiCnt = System.Text.Encoding.Default.GetByteCount(Me.Rtb_Memo.Text)
-            ' Here each CR adds 2 and each tab adds 1 to the byte count. This differs from the OK
-            ' check, which adds 2 per LF and nothing for tabs.
-            Dim arrListRtn As String() = Split(Me.Rtb_Memo.Text, ControlChars.Cr)
+            ' Here each LF adds 2 and each tab adds 1 to the byte count. The OK check adds 2 per LF
+            ' and nothing for tabs.
+            Dim arrListRtn As String() = Split(Me.Rtb_Memo.Text, ControlChars.Lf)
             intNowMojiCnt = intNowMojiCnt + (UBound(arrListRtn) * 2)
             Dim arrListTab As String() = Split(Me.Rtb_Memo.Text, ControlChars.Tab)
             intNowMojiCnt = intNowMojiCnt + (UBound(arrListTab))
 
             'ctrlキー押下時のみ
             If e.Control = True Then
+                ' Only a paste adds the clipboard's text.
+                If e.KeyCode = Keys.V Then intCliMojiCnt = System.Text.Encoding.Default.GetByteCount(strClipWork.GetData(System.Windows.Forms.DataFormats.Text))
                 MaxCount = intNowMojiCnt + intCliMojiCnt
             Else
                 MaxCount = intNowMojiCnt
@@ -207,7 +210,7 @@ Public Class Form02
                         Exit Sub
                 End Select
                 ' Ctrl+C still works over the limit because copying does not change the text.
-                If e.KeyCode = Keys.C Then   'コピー押下の場合
+                If e.KeyCode = Keys.C And e.Control Then   'コピー押下の場合
                     Exit Sub
                 End If
                 'キー入力を放棄する

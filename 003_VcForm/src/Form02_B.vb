@@ -52,8 +52,9 @@ Public Class Form02_B
             'DataReaderを閉じる
             objReader.Close()
         Catch ex As Exception
-            ' After an error the text read so far is still returned, not an empty string.
+            ' An error is logged and thrown on, so the caller can tell it from an empty memo.
             prVcDb.Sub_LF_LogOutPut(ex, "")
+            Throw
         Finally
             If objReader IsNot Nothing Then
                 objReader.Dispose()

@@ -8,7 +8,7 @@ Partial Class Form03
         If disposing AndAlso components03 IsNot Nothing Then
             components03.Dispose()
         End If
-        prForm03_B.Dispose()
+        If prForm03_B IsNot Nothing Then prForm03_B.Dispose()
         prForm03_B = Nothing
         MyBase.Dispose(disposing)
     End Sub

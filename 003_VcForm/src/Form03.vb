@@ -128,7 +128,7 @@ Public Class Form03
             Dim objOpenFileDialog As OpenFileDialog
             objOpenFileDialog = New OpenFileDialog()
             objOpenFileDialog.FileName = String.Empty
-            objOpenFileDialog.InitialDirectory = "C:＼"
+            objOpenFileDialog.InitialDirectory = "C:\"
             objOpenFileDialog.Filter = My.Resources.Fm03_Lbl_FileLoadPropaty
             objOpenFileDialog.FilterIndex = 1
             objOpenFileDialog.Title = My.Resources.Fm03_Lbl_FileLoadTitle
@@ -143,6 +143,7 @@ Public Class Form03
                 'テキストボックスへ選択されたファイルのパスを表示
                 Me.Txt_Pass.Text = objOpenFileDialog.FileName
             End If
+            objOpenFileDialog.Dispose()
         Catch ex As Exception
             Call prVcDb.Sub_LF_LogOutPut(ex, "")    ''''''''''''070604
         End Try

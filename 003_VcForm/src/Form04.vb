@@ -322,6 +322,9 @@ Public Class Form04
             If e.KeyChar = Chr(13) Then
                 Dim PpstrTag As String = Cmb_Tran.Tag.ToString
 
+                ' A typed value above 255 is stored as "001".
+                If Val(Txt_Tran.Text) > 255 Then Txt_Tran.Text = "001"
+
                 Select Case PpstrTag
                     Case "0"
                         prStrTran01 = Txt_Tran.Text
@@ -340,10 +343,6 @@ Public Class Form04
                         Lbl_Tran05.Text = prStrTran05
 
                 End Select
-
-                If CInt(grPara.StrColorHor) > 255 Then
-                    Me.Controls("Lbl_Tran0" & (CInt(Cmb_Tran.Tag) + 1).ToString()).Text = "001"
-                End If
 
                 Call Sub_Reload()
             End If

@@ -36,8 +36,10 @@ Public Class Form04_B
             End If
 
         Catch ex As Exception
-            ' Exceptions are only logged; E004 shows only for a false result.
+            ' An exception is logged, shows E004 like a false result, and rolls the update back.
             prVcDb.Sub_LF_LogOutPut(ex, "")
+            prVcDb.Sub_LM_Message("E004", "", "")
+            If Not prCmd Is Nothing Then prCmd.Transaction.Rollback()
         Finally
             ' The command is still set only when an exception skipped both branches.
             If Not prCmd Is Nothing Then prCmd.Dispose() : prCmd = Nothing

@@ -500,26 +500,25 @@ Public Class Form05
                     lLsb.SubItems.Add(prVcDb.Fnc_LD_NullToStrSQL(lODR.Item("FLG_JKN"))) '曜日指定
 
                     If prVcDb.Fnc_LD_NullToStrSQL(lODR.Item("FLG_FRI")) = "0" Then
-                        'チェックボックス 表示フラグOFF
+                        'チェックボックス 振替フラグOFF
                         lLsb.SubItems.Add(My.Resources.Lbl_No) '振替なし
-                        ' CheckBox2 is set again here from FLG_FRI after being set from OUT_JKN
-                        ' above, so after the loop it holds the last row's FLG_FRI state.
-                        CheckBox2.Checked = False
+                        ' After the loop the check boxes hold the last row's flags.
+                        CheckBox3.Checked = False
 
                         'チェックボックス 強制振替日指定OFF
                         CheckBox8.Checked = False
                     ElseIf prVcDb.Fnc_LD_NullToStrSQL(lODR.Item("FLG_FRI")) = "1" Then
-                        'チェックボックス 表示フラグだけON
+                        'チェックボックス 振替フラグだけON
                         lLsb.SubItems.Add(My.Resources.Lbl_Yes) '振替あり
-                        CheckBox2.Checked = True
+                        CheckBox3.Checked = True
 
                         'チェックボックス 強制振替日指定OFF
                         CheckBox8.Checked = False
 
                     Else
-                        'チェックボックス 表示フラグと強制振替日　指定 ON
+                        'チェックボックス 振替フラグと強制振替日　指定 ON
                         lLsb.SubItems.Add(My.Resources.Lbl_Kyosei) '強制振替
-                        CheckBox2.Checked = True
+                        CheckBox3.Checked = True
 
                         'チェックボックス 強制振替日指定ON
                         CheckBox8.Checked = True
@@ -663,6 +662,7 @@ Public Class Form05
             End If
         Catch ex As Exception
             Call prVcDb.Sub_LF_LogOutPut(ex, "")
+            FncVardate = 1
         Finally
         End Try
     End Function

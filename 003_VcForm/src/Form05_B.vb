@@ -57,9 +57,8 @@ Public Class Form05_B
 
             ' The batch file is written to Fnc_LF_GetAppDataPath(False) but run from pStrFilePass,
             ' so the two must name the same folder.
-            Shell(pStrFilePass & "\" & pStrFileName, AppWinStyle.MinimizedFocus)  'Batして実行
-            ' Shell returns without waiting. The file is deleted after only 50 ms, so the command
-            ' must have opened it by then.
+            Shell(pStrFilePass & "\" & pStrFileName, AppWinStyle.MinimizedFocus, True)  'Batして実行
+            ' Shell waits until the command has ended, and the file is deleted after that.
             System.Threading.Thread.Sleep(50)
             Kill(pStrFilePass & "\" & pStrFileName)
 

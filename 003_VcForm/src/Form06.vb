@@ -131,8 +131,9 @@ Public Class Form06
         '内容をリセット
         Rtb_Title.Text = ""
         ' Clearing first means a topic with no matching row shows empty boxes rather than the
-        ' previous topic.
+        ' previous topic, and its OK updates no row.
         Rtb_Memo.Text = ""
+        Me.Tag = ""
 
         'SQL作成
         wStrSql = wStrSql & " SELECT "
@@ -166,8 +167,6 @@ Public Class Form06
                 Rtb_Memo.Text = prVcDb.Fnc_LD_NullToStrSQL(wDr("DAT02"))
 
                 ' Me.Tag holds the INDEX of the shown entry, and Btn_Ok_Click updates that row.
-                ' Until a topic has been previewed, Tag is Nothing, the save throws, and the catch
-                ' logs it.
                 Me.Tag = prVcDb.Fnc_LD_NullToStrSQL(wDr("INDEX"))
             Loop
 
@@ -283,7 +282,8 @@ Public Class Form06
                         Exit Sub
                         'ctrl+c
                     Case System.Windows.Forms.Keys.C
-                        '何もしない
+                        ' Ctrl+C is let through; a plain C is blocked like any other key.
+                        If Not e.Control Then e.Handled = True : Call prVcDb.Sub_LM_Message("VCE009")
                     Case Else
                         ' Over prMaxMoji every other key is swallowed and VCE009 is shown. Ctrl+C
                         ' passes through so text can still be copied.
@@ -413,7 +413,8 @@ Public Class Form06
                         Exit Sub
                         'ctrl+c
                     Case System.Windows.Forms.Keys.C
-                        '何もしない
+                        ' Ctrl+C is let through; a plain C is blocked like any other key.
+                        If Not e.Control Then e.Handled = True : Call prVcDb.Sub_LM_Message("VCE009")
                     Case Else
                         e.Handled = True
                         Call prVcDb.Sub_LM_Message("VCE009")

@@ -248,8 +248,8 @@ Public Class VcDb
         Fnc_SQLUpdateDelIvent = " UPDATE DAT_CALENDER SET"
         Fnc_SQLUpdateDelIvent += "    [FLG_DEL] = " & Fnc_LD_IsNull_SQL("1")
         Fnc_SQLUpdateDelIvent += " WHERE "
-        Fnc_SQLUpdateDelIvent += "    MONTH = " & Fnc_LD_IsNull_SQL(Format(Now.Month, "00"))
-        Fnc_SQLUpdateDelIvent += "    AND DATE = " & Fnc_LD_IsNull_SQL(Format(Now.Day - 1, "00"))
+        Fnc_SQLUpdateDelIvent += "    MONTH = " & Fnc_LD_IsNull_SQL(Format(Now.AddDays(-1).Month, "00"))
+        Fnc_SQLUpdateDelIvent += "    AND DATE = " & Fnc_LD_IsNull_SQL(Format(Now.AddDays(-1).Day, "00"))
         Fnc_SQLUpdateDelIvent += "    AND OUT_JKN = '1'"
 
         Fnc_SQLUpdateDelIvent += "    AND FLG_DEL= '0'"

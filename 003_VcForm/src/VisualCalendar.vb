@@ -27,6 +27,10 @@ Partial Public Class VisualCalendar
     ''' may never be mapped. The tray is therefore entered after Shown.
     ''' </summary>
     Private prBlnShown As Boolean
+    ''' <summary>
+    ''' The day the grid was last moved on to; Timer1_Tick does the day-change work when today differs.
+    ''' </summary>
+    Private prDteToday As Date = DateAndTime.Now.Date
 
 #Region "Windows フォーム デザイナで生成されたコード "
     'VbをフォームLoadタイミングでは取れない
@@ -298,6 +302,8 @@ Partial Public Class VisualCalendar
 
         Dim strBackGrfFileName As String
         Dim pExc As Exception
+        ' The picture shown until now, disposed once another has replaced it.
+        Dim OldImage As Image = PictureBox1.Image
         Try
             ' A name without a full path is relative to the grf folder under the data path.
             If Not System.IO.Path.IsPathRooted(pStrFileName) Then
@@ -357,6 +363,7 @@ Partial Public Class VisualCalendar
                     Lbl_07.BackColor = Color.FromArgb(.IntColorValue, Color.Beige)
                 End If
             End With
+            If OldImage IsNot Nothing AndAlso OldImage IsNot PictureBox1.Image Then OldImage.Dispose()
         Catch pExc
             prVcDb.Sub_LF_LogOutPut(pExc, "")
         End Try
@@ -419,7 +426,7 @@ Partial Public Class VisualCalendar
 
         Catch pExc
             prVcDb.Sub_LF_LogOutPut(pExc, "")
-            pOleReader.Close()
+            If pOleReader IsNot Nothing Then pOleReader.Close()
         End Try
     End Sub
 #End Region
@@ -687,12 +694,12 @@ Partial Public Class VisualCalendar
         Dim pIntY As Integer
         Dim pExc As Exception
         Try
-            ' Timer1 ticks every 1000 ms, and the sum of hour, minute and second is zero only at
-            ' 00:00:00. So the day-change work runs only on a tick that lands in that first second
-            ' after midnight.
-            If DateAndTime.Now.Hour + DateAndTime.Now.Minute + DateAndTime.Now.Second <> 0 Then
+            ' Timer1 ticks every 1000 ms. The day-change work runs on the first tick after the date
+            ' has changed, even when no tick lands in the first second after midnight.
+            If DateAndTime.Now.Date = prDteToday Then
                 Exit Sub
             End If
+            prDteToday = DateAndTime.Now.Date
             Application.DoEvents()
             '日付切り替わり処理
             If Lbl_YYYYMM.Tag.ToString() = DateAndTime.Now.Year.ToString And _
@@ -714,6 +721,8 @@ Partial Public Class VisualCalendar
                 ' month change uses the current year.
                 Lbl_YYYYMM.Tag = DateAndTime.Now.Year
                 prVcDb.Sub_LB_LblTransmission(Lbl_YYYYMM, Format(Lbl_YYYYMM.Tag, "0000") & My.Resources.Lbl_Yer)
+                ' The same month index raises no change event, so the grid is redrawn here.
+                If ComboBox1.SelectedIndex = DateAndTime.Now.Month - 1 Then Sub_Set_DateDat(0, 0, pIntX, pIntY)
                 ComboBox1.SelectedIndex = DateAndTime.Now.Month - 1
             End If
             Me.Tag = "0"

@@ -112,9 +112,8 @@ Public Class Form07
 
                 End If
 
-                ' Only the day of month is compared; MONTH does not decide the tab for entries
-                ' with an explicit DATE.
-                If CInt(MyDayStr) = Date.Now.Day Then
+                ' Both the day and MONTH must be today's for the first tab.
+                If CInt(MyDayStr) = Date.Now.Day And CInt(wObjDr("MONTH")) = Date.Now.Month Then
                     Lbl_Title01.Text &= prLib_DB.Fnc_LD_NullToStrSQL(wObjDr("DATA")) & vbCrLf
                 Else
                     Lbl_Title02.Text &= prLib_DB.Fnc_LD_NullToStrSQL(wObjDr("DATA")) & vbCrLf

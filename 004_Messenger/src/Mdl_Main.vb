@@ -53,7 +53,7 @@ Module Mdl_Main
                                         System.Windows.Forms.SystemInformation.WorkingArea.Width - 436 _
                                        , System.Windows.Forms.SystemInformation.WorkingArea.Height - 230)
 
-                If My.Forms.Form07.WindowState <> FormWindowState.Minimized Then
+                If ObjForm1.WindowState <> FormWindowState.Minimized Then
 
 
                     ' The form disposes this Lib_DB when it closes.
