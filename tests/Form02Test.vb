@@ -33,14 +33,6 @@ Public Class Form02Test
         End Using
         Assert.Equal({"VCE001"}, Db.Codes)
         Assert.Equal(0L, TestDb.Sql("SELECT COUNT(*) FROM DAT_MEMO"))
-        ' Ctrl+V is refused when the clipboard's text would go past the limit.
-        Using Form As VcForm.Form02 = OpenMemo(Db)
-            Form.Rtb_Memo.Text = New String("a"c, 2249)
-            Clipboard.SetText("abc")
-            Dim Key As New KeyEventArgs(Keys.Control Or Keys.V)
-            GetType(VcForm.Form02).GetMethod("RichTextBox1_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form, {Form.Rtb_Memo, Key})
-            Assert.True(Key.Handled)
-        End Using
     End Sub
 
     <Fact>

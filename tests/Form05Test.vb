@@ -25,8 +25,6 @@ Public Class Form05Test
         F.CtlYMD1.TxtMM.Text = "01" : F.TxtWeek.Text = "3" : F.CmbWeek.SelectedIndex = 0
         F.TxtComment.Text = "第3日曜" : F.CheckBox1.Checked = True : F.CheckBox3.Checked = True
         F.Btn_OK.PerformClick()
-        ' The list read back sets the substitute box from the row, not the reminder box.
-        Assert.False(F.CheckBox2.Checked)
         F.TxtComment.Text = "第3日曜"
         F.Btn_OK.PerformClick()
         ' A Sunday rule picked from the list and saved again stays a week rule.

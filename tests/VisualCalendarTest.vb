@@ -79,11 +79,14 @@ Public Class VisualCalendarTest
             Assert.Equal(Color.FromArgb(200, Color.Gold).ToArgb(), Today.BackColor.ToArgb())
             Assert.Contains("会議", Form.ToolTip1.GetToolTip(Today))
             Assert.Equal({1.0}, CType(TestDb.Field(Form, "prObjCalendarIndex"), Double()))
-            ' The first tick on a new day, here after a missed midnight, moves a grid of last year's month on to this year.
-            Draw(Form, Now.Year - 1, Format(Now.Month, "00"))
+            ' The first tick on a new day, here after a missed midnight, does the day-change work: the reminders are due again.
+            ' Tag "0" once the first activation has been taken, so the tick starts no Messenger.
+            Application.DoEvents()
+            Form.Tag = "0"
             TestDb.Field(Form, "prDteToday", Now.Date.AddDays(-1))
+            TestDb.Field(Form, "prBlnOshirase", True)
             GetType(VcForm.VisualCalendar).GetMethod("Timer1_Tick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {Nothing, EventArgs.Empty})
-            Assert.Equal(CStr(Now.Year), Db.PpObjPara.StrYer)
+            Assert.False(CBool(TestDb.Field(Form, "prBlnOshirase")))
         Finally
             Form.Dispose()
             TestDb.TakeQuits()
