@@ -65,12 +65,12 @@ Public Class Lib_Base
 
             ' Counts bytes in code page 932, then adds 2 more bytes for every LF found. Example:
             ' "ab" & LF & "c" is 4 encoded bytes plus 1 * 2, giving 6.
-            Dim 乳B As Integer = System.Text.Encoding.GetEncoding(932).GetByteCount(pStrValue)
-            乳B += (UBound(Strings.Split(pStrValue, Chr(10))) * 2)
+            Dim intLenB As Integer = System.Text.Encoding.GetEncoding(932).GetByteCount(pStrValue)
+            intLenB += (UBound(Strings.Split(pStrValue, Chr(10))) * 2)
 
             ' A Nothing argument makes GetByteCount throw. That is logged here, and the function
             ' then returns 0.
-            Return 乳B
+            Return intLenB
         Catch exp As Exception
             Call Sub_LF_LogOutPut(exp)
         End Try
@@ -136,19 +136,19 @@ Public Class Lib_Base
     ' Return  : True:小数 False:整数
     ' =================================================================================================
     Public Function Fnc_LB_IsDecimal(ByVal pDblValue As Double) As Boolean
-        Dim 乳Blean As Boolean = False
+        Dim blnRet As Boolean = False
         Try
 
             ' Int rounds toward negative infinity, so -1.5 - (-2) = 0.5 and negative fractions are
             ' detected as well.
             If pDblValue - Int(pDblValue) <> 0 Then
-                乳Blean = True
+                blnRet = True
             End If
 
         Catch exp As Exception
             Call Sub_LF_LogOutPut(exp)
         End Try
-        Return 乳Blean
+        Return blnRet
     End Function
 
     ' =================================================================================================
@@ -158,7 +158,7 @@ Public Class Lib_Base
     ' Return  :文字列
     ' =================================================================================================
     Public Function Fnc_LB_DelChrCode(ByVal pObjValue As Object) As String
-        Dim 乳Str As String = ""
+        Dim strRet As String = ""
         Try
             Dim wrkStr As String
 
@@ -166,12 +166,12 @@ Public Class Lib_Base
             wrkStr = Strings.Replace(pObjValue.ToString, vbTab, "")
             wrkStr = Strings.Replace(wrkStr, vbCr, "")
             wrkStr = Strings.Replace(wrkStr, vbLf, "")
-            乳Str = wrkStr
+            strRet = wrkStr
 
         Catch exp As Exception
             Call Sub_LF_LogOutPut(exp)
         End Try
-        Return 乳Str
+        Return strRet
     End Function
 
     ' =================================================================================================
@@ -183,32 +183,32 @@ Public Class Lib_Base
     ' =================================================================================================
     Public Function Fnc_LB_GetYMD(ByVal pDteValue As Object, ByVal pStrValue As String) As String
         ' Runs outside Try, so a Nothing pDteValue throws to the caller instead of being logged.
-        Dim 乳Str As String = Fnc_LB_ConvYMD(pDteValue.ToString)
-        Dim 乳DteValue As DateTime
+        Dim strRet As String = Fnc_LB_ConvYMD(pDteValue.ToString)
+        Dim dteValue As DateTime
 
         Try
             ' Returns the "#MM/DD/YYYY#" string unchanged when IsDate rejects it.
-            If IsDate(乳Str) = False Then Exit Try
-            乳DteValue = CDate(乳Str)
+            If IsDate(strRet) = False Then Exit Try
+            dteValue = CDate(strRet)
 
             ' "Y" is zero-padded to 4 digits, "M" and "D" to 2. Any other code gives "".
             Select Case pStrValue
                 Case "Y"
-                    乳Str = Format(乳DteValue.Year, "0000")
+                    strRet = Format(dteValue.Year, "0000")
                 Case "M"
-                    乳Str = Format(乳DteValue.Month, "00")
+                    strRet = Format(dteValue.Month, "00")
                 Case "D"
-                    乳Str = Format(乳DteValue.Day, "00")
+                    strRet = Format(dteValue.Day, "00")
                 Case Else
-                    乳Str = String.Empty
+                    strRet = String.Empty
             End Select
 
         Catch exp As Exception
-            乳Str = ""
+            strRet = ""
             Call Sub_LF_LogOutPut(exp)
         End Try
 
-        Return 乳Str
+        Return strRet
     End Function
 
     ' =================================================================================================
@@ -218,21 +218,21 @@ Public Class Lib_Base
     ' Return  : 対象にされた部分 ※文字列("#MM/DD/YYYY#")
     ' =================================================================================================
     Public Function Fnc_LB_ConvYMD(ByVal pStrValue As String) As String
-        Dim 乳Str As String = ""
+        Dim strRet As String = ""
         Dim wrkStr As String
 
         Try
             ' Slashes are removed first, so "YYYY/MM/DD" and "YYYYMMDD" both work. Unpadded parts
             ' such as a single-digit month shift the positions that Mid reads.
             wrkStr = Strings.Replace(pStrValue, "/", "")
-            乳Str = "#" & Mid(wrkStr, 5, 2) & "/" & Mid(wrkStr, 7, 2) & "/" & Left(wrkStr, 4) & "#"
+            strRet = "#" & Mid(wrkStr, 5, 2) & "/" & Mid(wrkStr, 7, 2) & "/" & Left(wrkStr, 4) & "#"
 
 
         Catch exp As Exception
             Call Sub_LF_LogOutPut(exp)
         End Try
 
-        Return 乳Str
+        Return strRet
     End Function
 
     ''' <summary>
@@ -830,7 +830,7 @@ Public Class Lib_Base
     ''' <returns>RowIndex Array</returns>
     ''' <remarks></remarks>
     Public Function Fnc_LB_DgvSelectIndex(ByVal pObjDataGridView As DataGridView, Optional ByVal pIntSelectFlg As Integer = 0) As Integer()
-        Dim ColIdx As Integer
+        Dim RowIdx As Integer
         Dim SelectIdxCnt As Integer
         Dim dgvSelectIdx() As Integer = Nothing
         Try
@@ -842,22 +842,21 @@ Public Class Lib_Base
             dgvSelectIdx(SelectIdxCnt) = -1
             Select Case pIntSelectFlg
                 Case 0
-                    For ColIdx = 0 To pObjDataGridView.RowCount - 1
-                        ' Mode 0 tests whether the cell in column 0 is selected. ColIdx holds a
-                        ' row index.
-                        If pObjDataGridView(0, ColIdx).Selected = True Then
+                    For RowIdx = 0 To pObjDataGridView.RowCount - 1
+                        ' Mode 0 tests whether the cell in column 0 is selected.
+                        If pObjDataGridView(0, RowIdx).Selected = True Then
                             ReDim Preserve dgvSelectIdx(SelectIdxCnt)
-                            dgvSelectIdx(SelectIdxCnt) = ColIdx
+                            dgvSelectIdx(SelectIdxCnt) = RowIdx
                             SelectIdxCnt += 1
                         End If
                     Next
                 Case Else
-                    For ColIdx = 0 To pObjDataGridView.RowCount - 1
+                    For RowIdx = 0 To pObjDataGridView.RowCount - 1
                         ' This mode reads the column 0 value as a Boolean. A value CBool cannot
                         ' convert is logged, and Nothing is returned in that case.
-                        If CBool(pObjDataGridView(0, ColIdx).Value) = True Then
+                        If CBool(pObjDataGridView(0, RowIdx).Value) = True Then
                             ReDim Preserve dgvSelectIdx(SelectIdxCnt)
-                            dgvSelectIdx(SelectIdxCnt) = ColIdx
+                            dgvSelectIdx(SelectIdxCnt) = RowIdx
                             SelectIdxCnt += 1
                         End If
                     Next
@@ -882,21 +881,21 @@ Public Class Lib_Base
         ' before indexing.
         Dim ListIdx As Integer
         Dim SelectIdxCnt As Integer
-        Dim dgvSelectIdx() As Integer = Nothing
+        Dim lsvSelectIdx() As Integer = Nothing
         Try
             ' As in the grid version, an empty selection returns {-1}. The first selected item
             ' overwrites that slot.
-            ReDim Preserve dgvSelectIdx(SelectIdxCnt)
-            dgvSelectIdx(SelectIdxCnt) = -1
+            ReDim Preserve lsvSelectIdx(SelectIdxCnt)
+            lsvSelectIdx(SelectIdxCnt) = -1
             For ListIdx = 0 To pObjListView.Items.Count - 1
                 If pObjListView.Items(ListIdx).Selected = True Then
-                    ReDim Preserve dgvSelectIdx(SelectIdxCnt)
-                    dgvSelectIdx(SelectIdxCnt) = ListIdx
+                    ReDim Preserve lsvSelectIdx(SelectIdxCnt)
+                    lsvSelectIdx(SelectIdxCnt) = ListIdx
                     SelectIdxCnt += 1
                 End If
             Next
-            Fnc_LB_LsvSelectIndex = dgvSelectIdx
-            Erase dgvSelectIdx
+            Fnc_LB_LsvSelectIndex = lsvSelectIdx
+            Erase lsvSelectIdx
 
         Catch exp As Exception
             Call Sub_LF_LogOutPut(exp)

@@ -90,7 +90,7 @@ Partial Public Class Lib_DB
             For Each VarEng As String In ProvList
                 ' ObjErr is replaced on every attempt, so after the loop it describes the last
                 ' provider tried.
-                ObjErr = Fnc_LD_OLEDB_GetXX(pObjDbConnPara, VarEng)
+                ObjErr = Fnc_LD_OLEDB_Open(pObjDbConnPara, VarEng)
                 If ObjErr.DbConRet Then
                     pObjDbConnPara.OleNameVersion = VarEng
                     Exit For
@@ -114,17 +114,17 @@ Partial Public Class Lib_DB
 
 
     ''' <summary>
-    ''' OLE DBXX(1)
+    ''' OLE DB接続
     ''' </summary>
     ''' <param name="pObjDbConnPara">DB接続構造体</param>
     ''' <param name="pStrConName">プロバイダー名</param>
     ''' <returns>エラー構造体</returns>
     ''' <remarks></remarks>
-    Private Function Fnc_LD_OLEDB_GetXX(ByRef pObjDbConnPara As grObjDbConn_Para, pStrConName As String) As prObjException_Para
-        Dim ObjXX As New prObjException_Para
+    Private Function Fnc_LD_OLEDB_Open(ByRef pObjDbConnPara As grObjDbConn_Para, pStrConName As String) As prObjException_Para
+        Dim ObjRet As New prObjException_Para
         Try
             ' This stays True unless Open or the connection constructor throws.
-            ObjXX.DbConRet = True
+            ObjRet.DbConRet = True
             '-------------------------
             '通常
             If pObjDbConnPara.StrMdbPassword Is Nothing Then
@@ -135,10 +135,10 @@ Partial Public Class Lib_DB
             End If
             pObjDbConnPara.OleConn.Open()
         Catch ex As Exception
-            ObjXX.Exception = ex
-            ObjXX.DbConRet = False
+            ObjRet.Exception = ex
+            ObjRet.DbConRet = False
         End Try
-        Return ObjXX
+        Return ObjRet
     End Function
 
     Private Function Fnc_LD_IsExistOleDbProvider() As String
