@@ -66,7 +66,7 @@ Public Class Lib_Base
             ' Counts bytes in code page 932, then adds 2 more bytes for every LF found. Example:
             ' "ab" & LF & "c" is 4 encoded bytes plus 1 * 2, giving 6.
             Dim intLenB As Integer = System.Text.Encoding.GetEncoding(932).GetByteCount(pStrValue)
-            intLenB += (UBound(Strings.Split(pStrValue, Chr(10))) * 2)
+            intLenB += (UBound(Strings.Split(pStrValue, vbLf)) * 2)
 
             ' A Nothing argument makes GetByteCount throw. That is logged here, and the function
             ' then returns 0.
@@ -650,7 +650,7 @@ Public Class Lib_Base
     Public Function Fnc_LB_GetWeekToDate(ByVal pIntYear As Integer, ByVal pIntMonth As Integer, ByVal pIntWeekDay As Integer, ByVal pIntWeekNum As Integer) As DateTime
         Try
             Dim WeekDay As Integer = pIntWeekDay
-            Dim dtmCurrentDay As DateTime = Date.Parse(DateValue(pIntYear & "/" & pIntMonth & "/01").ToString)
+            Dim dtmCurrentDay As DateTime = DateValue(pIntYear & "/" & pIntMonth & "/01")
             Dim intTmp As Integer
 
             ' intTmp is the offset from the 1st to the requested weekday inside the Sunday-started
