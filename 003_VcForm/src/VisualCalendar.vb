@@ -47,7 +47,6 @@ Partial Public Class VisualCalendar
         ' the constructor may reach the database.
         prVcDb.Fnc_LD_DbConnLD(prVcDb.PpObjDbConnPara, True)
         Dim 現在の日 As DateTime = DateTime.Now
-        Dim Fl As Integer = FreeFile()
         'この呼び出しは Windows フォーム デザイナで必要です。
         InitializeComponent()
         Dim pExc As Exception
@@ -95,13 +94,13 @@ Partial Public Class VisualCalendar
                 AddHandler .ObjNotifyIcon.DoubleClick, AddressOf NotifyIcon1_MouseDoubleClick
             End With
             Label1.Text = My.Resources.Lbl_Month
-            ContextMenu1.MenuItems.Item(0).Text = My.Resources.Ctt_BackSet
-            ContextMenu1.MenuItems.Item(2).Text = My.Resources.Ctt_BaseSet
-            ContextMenu1.MenuItems.Item(3).Text = My.Resources.Ctt_SceduleSet
-            ContextMenu1.MenuItems.Item(4).Text = My.Resources.Ctt_DbMente
-            ContextMenu1.MenuItems.Item(5).Text = My.Resources.Ctt_LogBackSerch
-            ContextMenu1.MenuItems.Item(6).Text = My.Resources.Ctt_Version
-            ContextMenu1.MenuItems.Item(7).Text = My.Resources.Ctt_Message
+            Mnu_BackPaint.Text = My.Resources.Ctt_BackSet
+            Mnu_BaseSet.Text = My.Resources.Ctt_BaseSet
+            Mnu_CommentSet.Text = My.Resources.Ctt_SceduleSet
+            Mnu_DbOptimiz.Text = My.Resources.Ctt_DbMente
+            Mnu_Explorer.Text = My.Resources.Ctt_LogBackSerch
+            Mnu_Var.Text = My.Resources.Ctt_Version
+            Mnu_Oshirase.Text = My.Resources.Ctt_Message
             ToolTip1.SetToolTip(PictureBox1, My.Resources.Fm01_Lbl_ToolTip1)
             'ユーザーごとの基本位置を取得
             If Fnc_GetUserInfo() = False Then
@@ -138,7 +137,7 @@ Partial Public Class VisualCalendar
                     Lbl(J, I) = New Label
                     With Lbl(J, I)
                         Controls.Add(Lbl(J, I))
-                        AddHandler Lbl(J, I).DoubleClick, AddressOf Labelxxx_DoubleClick
+                        AddHandler Lbl(J, I).DoubleClick, AddressOf Lbl_DoubleClick
                         .Visible = False
                         .Text = String.Empty
                         .Font = New System.Drawing.Font("ＭＳ Ｐ明朝", 12.0!, System.Drawing.FontStyle.Regular)
@@ -371,15 +370,14 @@ Partial Public Class VisualCalendar
 #End Region
 
 #Region "備考取得処理"
-    Private Sub Sub_GetSelectLbl(ByVal pOleConn As OleDb.OleDbConnection, ByVal pIntCount As Integer, ByRef plblCalender As Label, _
+    Private Sub Sub_GetSelectLbl(ByVal pOleConn As OleDb.OleDbConnection, ByVal pIntDay As Integer, ByRef plblCalender As Label, _
                                  ByRef pStrComment As String, ByRef pBlnOldHol As Boolean, ByRef pStrIndex As String, ByVal pBlnToday As Boolean)
 
         Dim pDateTime As DateTime
-        Dim I As Integer = 0
         Dim pOleReader As OleDb.OleDbDataReader = Nothing
         Dim pExc As Exception
         Try
-            pOleReader = prForm01_B.Fnc_SelectLbl(prVcDb.PpObjDbConnPara, pIntCount, ComboBox1.Text)
+            pOleReader = prForm01_B.Fnc_SelectLbl(prVcDb.PpObjDbConnPara, pIntDay, ComboBox1.Text)
             '抽出されるたびに処理を分岐
             While pOleReader.Read()
                 pDateTime = prForm01_B.Fnc_GetCalendarToDate(pOleReader, Lbl_YYYYMM.Tag.ToString)
@@ -392,11 +390,11 @@ Partial Public Class VisualCalendar
                     End If
                 End If
 
-                If pDateTime.Day = pIntCount Then
+                If pDateTime.Day = pIntDay Then
                     pStrComment = pStrComment & CStr(pOleReader("DATA"))
                     ' A nonzero stored DATE earlier than the cell's day means the entry was moved
                     ' forward, so the Lbl_Furikaebi text is appended.
-                    If CInt(pOleReader("DATE")) < pIntCount And CInt(pOleReader("DATE")) <> 0 Then
+                    If CInt(pOleReader("DATE")) < pIntDay And CInt(pOleReader("DATE")) <> 0 Then
                         pStrComment = pStrComment & My.Resources.Lbl_Furikaebi
                     End If
                     pStrComment = pStrComment & vbCrLf
@@ -415,7 +413,7 @@ Partial Public Class VisualCalendar
             End While
             pOleReader.Close()
             '第一土曜日の場合
-            If pDateTime.Month = 5 And pIntCount = 6 Then
+            If pDateTime.Month = 5 And pIntDay = 6 Then
                 If CDate("#" & pDateTime.Month & "/3/" & pDateTime.Year & "#").DayOfWeek = DayOfWeek.Sunday Or CDate("#" & pDateTime.Month & "/3/" & pDateTime.Year & "#").DayOfWeek = DayOfWeek.Saturday Then
                     pStrComment = pStrComment & My.Resources.Lbl_Furikaebi
                     If Not pBlnToday Then
@@ -432,37 +430,37 @@ Partial Public Class VisualCalendar
 #End Region
 
 #Region "備考内容確認処理"
-    Private Sub Labelxxx_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim pIntShiftKey As Integer
+    Private Sub Lbl_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim pIntAltKey As Integer
         Dim pForm As Form
-        Dim prStrDate As String
-        Dim prStrInfo As String
+        Dim pStrDate As String
+        Dim pStrInfo As String
         Dim pExc As Exception
         Try
-            pIntShiftKey = 0
+            pIntAltKey = 0
             ' The clicked label's Tag must hold the day number, which is padded to two digits
             ' here.
-            prStrDate = Lbl_YYYYMM.Tag.ToString() & My.Resources.Lbl_Yer & ComboBox1.Text & My.Resources.Lbl_Month & _
+            pStrDate = Lbl_YYYYMM.Tag.ToString() & My.Resources.Lbl_Yer & ComboBox1.Text & My.Resources.Lbl_Month & _
                         Format(CType(sender, Label).Tag, "00") & My.Resources.Lbl_Day
-            prStrInfo = ToolTip1.GetToolTip(CType(sender, Label))
+            pStrInfo = ToolTip1.GetToolTip(CType(sender, Label))
             Select Case Control.ModifierKeys
                 Case Keys.Shift
-                    pForm = New Form06(prVcDb, prStrDate, prStrInfo)
+                    pForm = New Form06(prVcDb, pStrDate, pStrInfo)
                     pForm.Tag = "0"
-                    pIntShiftKey = 0
+                    pIntAltKey = 0
                 Case Keys.Alt
-                    pForm = New Form05(prVcDb, prVcDb.PpObjPara, prStrDate)
+                    pForm = New Form05(prVcDb, prVcDb.PpObjPara, pStrDate)
                     pForm.Tag = "2"
-                    pIntShiftKey = 1
+                    pIntAltKey = 1
                 Case Else
-                    pForm = New Form02(prVcDb, prStrDate)
+                    pForm = New Form02(prVcDb, pStrDate)
                     pForm.Tag = "0"
-                    pIntShiftKey = 0
+                    pIntAltKey = 0
             End Select
             pForm.ShowDialog()
-            ' Only the Alt path sets pIntShiftKey to 1. Form05 starts with Tag "2", so the grid is
+            ' Only the Alt path sets pIntAltKey to 1. Form05 starts with Tag "2", so the grid is
             ' redrawn unless the dialog sets Tag to "0".
-            If pForm.Tag.ToString <> "0" And pIntShiftKey = 1 Then
+            If pForm.Tag.ToString <> "0" And pIntAltKey = 1 Then
                 Sub_Set_DateDat(0, 0, 0, 0)
                 Call Sub_SetGrfCont(prVcDb.PpObjPara.StrBackGrfFileName)
             End If
@@ -493,7 +491,7 @@ Partial Public Class VisualCalendar
     End Sub
     Private Sub Sub_OutPutForm07()
         Dim I As Integer
-        Dim pStrName As String
+        Dim pStrIndex As String
         Dim pExc As Exception
         Try
             'お知らせオプション検索処理
@@ -507,15 +505,15 @@ Partial Public Class VisualCalendar
             'お知らせがなければ
             I = 0
             '配列数ループ
-            pStrName = ""
+            pStrIndex = ""
             ' Any running Messenger process is ended first, so only one reminder window exists.
             prVcDb.Fnc_LB_ProcessKill("Messenger")
             For I = 0 To UBound(prObjCalendarIndex)
-                pStrName = pStrName & "|" & prObjCalendarIndex(I)
+                pStrIndex = pStrIndex & "|" & prObjCalendarIndex(I)
             Next I
             ' All of this is passed as one quoted argument joined by "|". For example, indexes 3
             ' and 7 give "...|<IntColorValue2>|3|7".
-            Shell(prVcDb.Fnc_LF_GetAppDataPath(True) & "\Messenger.exe """ & prVcDb.grStrApricationName & "|" & prVcDb.PpObjPara.IntColorValue2 & pStrName & """", AppWinStyle.MinimizedFocus, False, -1)
+            Shell(prVcDb.Fnc_LF_GetAppDataPath(True) & "\Messenger.exe """ & prVcDb.grStrApricationName & "|" & prVcDb.PpObjPara.IntColorValue2 & pStrIndex & """", AppWinStyle.MinimizedFocus, False, -1)
             ' This blocks repeat launches until Mnu_Oshirase or the midnight tick clears the flag.
             prBlnOshirase = True
         Catch pExc
@@ -546,7 +544,7 @@ Partial Public Class VisualCalendar
 #End Region
 
 #Region "ポップアップメニュー各処理"
-    Private Sub Mnu_BackPaIntClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_BackPaint.Click
+    Private Sub Mnu_BackPaint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_BackPaint.Click
         '背景色変更メソッド
         Dim frmSet03 As Form03
         Dim pExc As Exception
@@ -640,13 +638,13 @@ Partial Public Class VisualCalendar
         End Try
     End Sub
     Private Sub Mnu_Var_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mnu_Var.Click
-        Dim pForm05 As Dialog1
+        Dim pForm As Dialog1
         Dim pExc As Exception
         Try
-            pForm05 = New Dialog1()
-            pForm05.ShowDialog()
-            pForm05.Dispose()
-            pForm05 = Nothing
+            pForm = New Dialog1()
+            pForm.ShowDialog()
+            pForm.Dispose()
+            pForm = Nothing
             System.GC.Collect()
         Catch pExc
             prVcDb.Sub_LF_LogOutPut(pExc, "")
@@ -678,7 +676,7 @@ Partial Public Class VisualCalendar
                     With .ObjNotifyIcon
                         .BalloonTipTitle = Strings.Left(Now.Date.ToString, 10)
                         ' The first index is the row (0-5), the second the column (0-6).
-                        .BalloonTipText = ToolTip1.GetToolTip(Lbl(pIntX, pIntY)).ToString
+                        .BalloonTipText = ToolTip1.GetToolTip(Lbl(pIntX, pIntY))
                         .BalloonTipIcon = ToolTipIcon.Info
                         ' The balloon is shown for 12000 ms and only while minimized.
                         .ShowBalloonTip(12000)
@@ -826,24 +824,24 @@ Partial Public Class VisualCalendar
     ''' <summary>
     ''' pIntDay values 0-6 map to Lbl_01 to Lbl_07. Other values change nothing.
     ''' </summary>
-    Public Sub Sub_SetControl(ByVal pIntDay As Integer, ByVal pStrDay As String)
+    Public Sub Sub_SetControl(ByVal pIntDay As Integer, ByVal pStrColor As String)
         Dim pExc As Exception
         Try
             Select Case pIntDay
                 Case 0
-                    Lbl_01.ForeColor = prVcDb.Fnc_LB_SetColor(pStrDay)
+                    Lbl_01.ForeColor = prVcDb.Fnc_LB_SetColor(pStrColor)
                 Case 1
-                    Lbl_02.ForeColor = prVcDb.Fnc_LB_SetColor(pStrDay)
+                    Lbl_02.ForeColor = prVcDb.Fnc_LB_SetColor(pStrColor)
                 Case 2
-                    Lbl_03.ForeColor = prVcDb.Fnc_LB_SetColor(pStrDay)
+                    Lbl_03.ForeColor = prVcDb.Fnc_LB_SetColor(pStrColor)
                 Case 3
-                    Lbl_04.ForeColor = prVcDb.Fnc_LB_SetColor(pStrDay)
+                    Lbl_04.ForeColor = prVcDb.Fnc_LB_SetColor(pStrColor)
                 Case 4
-                    Lbl_05.ForeColor = prVcDb.Fnc_LB_SetColor(pStrDay)
+                    Lbl_05.ForeColor = prVcDb.Fnc_LB_SetColor(pStrColor)
                 Case 5
-                    Lbl_06.ForeColor = prVcDb.Fnc_LB_SetColor(pStrDay)
+                    Lbl_06.ForeColor = prVcDb.Fnc_LB_SetColor(pStrColor)
                 Case 6
-                    Lbl_07.ForeColor = prVcDb.Fnc_LB_SetColor(pStrDay)
+                    Lbl_07.ForeColor = prVcDb.Fnc_LB_SetColor(pStrColor)
             End Select
         Catch pExc
             prVcDb.Sub_LF_LogOutPut(pExc, "")
