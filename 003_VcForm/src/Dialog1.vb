@@ -7,7 +7,7 @@ Public Class Dialog1
 
     Public Sub New()
         InitializeComponent()
-        AddHandler Me.MouseDown, AddressOf Form1_MouseDown
+        AddHandler Me.MouseDown, AddressOf Dialog1_MouseDown
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
@@ -20,13 +20,13 @@ Public Class Dialog1
         Me.Close()
     End Sub
 
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Dialog1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
             mousePoint = New Point(-e.X, -e.Y)
         End If
     End Sub
 
-    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub Dialog1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         ' The And mask keeps the drag going when other buttons are held together with the left
         ' one.
         If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then

@@ -95,10 +95,9 @@ Public Class Form01_B
     End Function
 
     Public Function Fnc_MaxRecodeCountChek(ByVal pObjDbConnPara As Lib_DB.grObjDbConn_Para, ByVal pStrDbName As String) As Boolean
-        Const CntMaxCount As Double = 100000
         Fnc_MaxRecodeCountChek = False
         ' The limit is inclusive: exactly 100000 rows already returns True.
-        If prVcDb.Fnc_LD_GetRecodeCount(pObjDbConnPara, pStrDbName) >= CntMaxCount Then
+        If prVcDb.Fnc_LD_GetRecodeCount(pObjDbConnPara, pStrDbName) >= Lib_DB.grDbCountMax Then
             Fnc_MaxRecodeCountChek = True
         End If
     End Function
@@ -160,7 +159,7 @@ Public Class Form01_B
 
     End Sub
 
-    Public Function Fnc_GetUserInfo(ByVal pObjDbConnPara As Lib_DB.grObjDbConn_Para, ByRef prPara As Class1.grParaSet) As Class1.grRetSet
+    Public Function Fnc_GetUserInfo(ByVal pObjDbConnPara As Lib_DB.grObjDbConn_Para, ByRef pObjPara As Class1.grParaSet) As Class1.grRetSet
         Dim oleReader As OleDbDataReader
         Try
             Try
@@ -171,24 +170,24 @@ Public Class Form01_B
                 While oleReader.Read()
                     'ユーザー情報セット
                     With Fnc_GetUserInfo
-                        prPara.StrBackGrfFileName = prVcDb.Fnc_LD_NullToStrSQL(oleReader("FILE_PASS"))
-                        prPara.StrBackGrf_CName = prVcDb.Fnc_LD_NullToStrSQL(oleReader("C_NAME"))
-                        prPara.IntColorValue = oleReader("ALPHA_FLG")
-                        prPara.IntColorValue2 = oleReader("ALPHA_FLG2")
-                        prPara.StrColorToday = prVcDb.Fnc_LD_NullToStrSQL(oleReader("COLOR_DATE01FLG"))
-                        prPara.StrColorSat = prVcDb.Fnc_LD_NullToStrSQL(oleReader("COLOR_DATE02FLG"))
-                        prPara.StrColorSun = prVcDb.Fnc_LD_NullToStrSQL(oleReader("COLOR_DATE03FLG"))
-                        prPara.StrColorWee = prVcDb.Fnc_LD_NullToStrSQL(oleReader("COLOR_DATE04FLG"))
-                        prPara.StrColorHor = prVcDb.Fnc_LD_NullToStrSQL(oleReader("COLOR_DATE05FLG"))
-                        prPara.StrDay01 = prVcDb.Fnc_LD_NullToStrSQL(oleReader("DAY_01"))
-                        prPara.StrDay02 = prVcDb.Fnc_LD_NullToStrSQL(oleReader("DAY_02"))
-                        prPara.StrWeekFarst = prVcDb.Fnc_LD_NullToStrSQL(oleReader("WEEK_FARST"))
+                        pObjPara.StrBackGrfFileName = prVcDb.Fnc_LD_NullToStrSQL(oleReader("FILE_PASS"))
+                        pObjPara.StrBackGrf_CName = prVcDb.Fnc_LD_NullToStrSQL(oleReader("C_NAME"))
+                        pObjPara.IntColorValue = oleReader("ALPHA_FLG")
+                        pObjPara.IntColorValue2 = oleReader("ALPHA_FLG2")
+                        pObjPara.StrColorToday = prVcDb.Fnc_LD_NullToStrSQL(oleReader("COLOR_DATE01FLG"))
+                        pObjPara.StrColorSat = prVcDb.Fnc_LD_NullToStrSQL(oleReader("COLOR_DATE02FLG"))
+                        pObjPara.StrColorSun = prVcDb.Fnc_LD_NullToStrSQL(oleReader("COLOR_DATE03FLG"))
+                        pObjPara.StrColorWee = prVcDb.Fnc_LD_NullToStrSQL(oleReader("COLOR_DATE04FLG"))
+                        pObjPara.StrColorHor = prVcDb.Fnc_LD_NullToStrSQL(oleReader("COLOR_DATE05FLG"))
+                        pObjPara.StrDay01 = prVcDb.Fnc_LD_NullToStrSQL(oleReader("DAY_01"))
+                        pObjPara.StrDay02 = prVcDb.Fnc_LD_NullToStrSQL(oleReader("DAY_02"))
+                        pObjPara.StrWeekFarst = prVcDb.Fnc_LD_NullToStrSQL(oleReader("WEEK_FARST"))
                         .StrTREI = oleReader("TREI").ToString()
                         .IntX_PARA = oleReader("X_PARA")
                         .IntY_PARA = oleReader("Y_PARA")
-                        prPara.ObjNotifyIcon.Visible = True
-                        prPara.StrTopix = prVcDb.Fnc_LD_NullToStrSQL(oleReader("TOPIX_FLG"))
-                        prPara.StrArerm = prVcDb.Fnc_LD_NullToStrSQL(oleReader("ARARM_FLG"))
+                        pObjPara.ObjNotifyIcon.Visible = True
+                        pObjPara.StrTopix = prVcDb.Fnc_LD_NullToStrSQL(oleReader("TOPIX_FLG"))
+                        pObjPara.StrArerm = prVcDb.Fnc_LD_NullToStrSQL(oleReader("ARARM_FLG"))
                     End With
                 End While
                 oleReader.Close()
@@ -202,11 +201,11 @@ Public Class Form01_B
 
     End Function
 
-    Public Function Fnc_PicName(ByVal pObjDbConnPara As Lib_DB.grObjDbConn_Para, ByVal StrBackGrfFileName As String) As String
+    Public Function Fnc_PicName(ByVal pObjDbConnPara As Lib_DB.grObjDbConn_Para, ByVal pStrPicNo As String) As String
         Dim oleReader As OleDbDataReader
         Fnc_PicName = ""
         Try
-            oleReader = prVcDb.Fnc_LD_Select(pObjDbConnPara, prVcDb.Fnc_SQLPicName(StrBackGrfFileName))
+            oleReader = prVcDb.Fnc_LD_Select(pObjDbConnPara, prVcDb.Fnc_SQLPicName(pStrPicNo))
             While oleReader.Read()
                 With Fnc_PicName
                     ' With several rows the last C_NAME wins. With none the result stays "".
@@ -223,11 +222,10 @@ Public Class Form01_B
     ''' <summary>
     ''' The reader is returned open and the caller must close it. On failure Nothing is returned.
     ''' </summary>
-    Public Function Fnc_SelectLbl(ByVal pObjDbConnPara As Lib_DB.grObjDbConn_Para, ByVal pIntCount As Integer, ByVal pStrComboBox As String) As OleDbDataReader
-        Dim pRet As Integer = 0
+    Public Function Fnc_SelectLbl(ByVal pObjDbConnPara As Lib_DB.grObjDbConn_Para, ByVal pIntDay As Integer, ByVal pStrComboBox As String) As OleDbDataReader
         Dim oleReader As OleDbDataReader = Nothing
         Try
-            oleReader = prVcDb.Fnc_LD_Select(pObjDbConnPara, prVcDb.Fnc_SQLSelectLbl(pIntCount, pStrComboBox))
+            oleReader = prVcDb.Fnc_LD_Select(pObjDbConnPara, prVcDb.Fnc_SQLSelectLbl(pIntDay, pStrComboBox))
             Return oleReader
         Catch ex As Exception
             prVcDb.Sub_LF_LogOutPut(ex, "")
@@ -239,17 +237,17 @@ Public Class Form01_B
     Public Sub Sub_PicName(ByVal pObjDbConnPara As Lib_DB.grObjDbConn_Para, ByRef pObjPara As Class1.grParaSet)
         Try
             pObjPara.StrBackGrf_CName = String.Empty
-            Dim pStrStringCnt As Integer
+            Dim pIntStringCnt As Integer
             ' With no "_", InStr is 0 and the prefix length is 0. Otherwise it is the length of
             ' the text before the first "_".
             If InStr(pObjPara.StrBackGrfFileName, "_") = 0 Then
-                pStrStringCnt = Len(Mid(pObjPara.StrBackGrfFileName, 1, InStr(pObjPara.StrBackGrfFileName, "_")))
+                pIntStringCnt = Len(Mid(pObjPara.StrBackGrfFileName, 1, InStr(pObjPara.StrBackGrfFileName, "_")))
             Else
-                pStrStringCnt = Len(Mid(pObjPara.StrBackGrfFileName, 1, InStr(pObjPara.StrBackGrfFileName, "_") - 1))
+                pIntStringCnt = Len(Mid(pObjPara.StrBackGrfFileName, 1, InStr(pObjPara.StrBackGrfFileName, "_") - 1))
             End If
             ' For example, "abc1234567890_12.jpg" has a 13-character prefix. Mid(4, 13) gives
             ' "1234567890_12", which is numeric without "_", so "abc12" is looked up.
-            If pStrStringCnt = 13 And IsNumeric(Replace(Mid(pObjPara.StrBackGrfFileName, 4, 13), "_", "")) Then
+            If pIntStringCnt = 13 And IsNumeric(Replace(Mid(pObjPara.StrBackGrfFileName, 4, 13), "_", "")) Then
                 pObjPara.StrBackGrf_CName = Fnc_PicName(pObjDbConnPara, Left(pObjPara.StrBackGrfFileName, 5))
             End If
         Catch ex As Exception

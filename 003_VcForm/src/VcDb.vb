@@ -226,16 +226,16 @@ Public Class VcDb
     ''' <summary>
     ''' 背景画像選択時Piｃネーム取得
     ''' </summary>
-    ''' <param name="pStrBackGrfFileName">ファイルパス</param>
+    ''' <param name="pStrPicNo">画像番号</param>
     ''' <returns>SQL</returns>
     ''' <remarks></remarks>
-    Public Function Fnc_SQLPicName(ByVal pStrBackGrfFileName As String) As String
+    Public Function Fnc_SQLPicName(ByVal pStrPicNo As String) As String
         Fnc_SQLPicName = String.Empty
         Fnc_SQLPicName += " SELECT * "
         Fnc_SQLPicName += " FROM  "
         Fnc_SQLPicName += "       DAT_PICNAME "
         Fnc_SQLPicName += " WHERE "
-        Fnc_SQLPicName += "    PIC_NO = '" & VB.Replace(pStrBackGrfFileName, "'", "''") & "'"
+        Fnc_SQLPicName += "    PIC_NO = '" & VB.Replace(pStrPicNo, "'", "''") & "'"
     End Function
 
     ''' <summary>
@@ -258,11 +258,11 @@ Public Class VcDb
     ''' <summary>
     ''' ラベル色付用SQL
     ''' </summary>
-    ''' <param name="pIntCount">インデックス</param>
+    ''' <param name="pIntDay">日</param>
     ''' <param name="pStrComboBox">コンボボックス選択値</param>
     ''' <returns>SQL</returns>
     ''' <remarks></remarks>
-    Public Function Fnc_SQLSelectLbl(ByVal pIntCount As Integer, ByVal pStrComboBox As String) As String
+    Public Function Fnc_SQLSelectLbl(ByVal pIntDay As Integer, ByVal pStrComboBox As String) As String
 
         Fnc_SQLSelectLbl = String.Empty
         Fnc_SQLSelectLbl += " SELECT *  "
@@ -270,7 +270,7 @@ Public Class VcDb
         Fnc_SQLSelectLbl += "      DAT_CALENDER"
         Fnc_SQLSelectLbl += " WHERE "
         Fnc_SQLSelectLbl += "     [MONTH] = '" & VB.Replace(pStrComboBox, "'", "''") & "'"
-        Fnc_SQLSelectLbl += " AND ([DATE] = '" & Format(pIntCount, "00") & "' OR [DATE] ='00' OR [FLG_FRI] <> '0' OR [FLG_ULU] ='1' ) "
+        Fnc_SQLSelectLbl += " AND ([DATE] = '" & Format(pIntDay, "00") & "' OR [DATE] ='00' OR [FLG_FRI] <> '0' OR [FLG_ULU] ='1' ) "
         Fnc_SQLSelectLbl += " AND [FLG_PRV] ='00' "
         Fnc_SQLSelectLbl += " AND ([FLG_DEL] ='0' "
         Fnc_SQLSelectLbl += " OR [FLG_DEL] ='9') "
