@@ -108,7 +108,7 @@ Public Class Form02
             '対象の文字数を数えsetする
             intMojiSize = System.Text.Encoding.Default.GetByteCount(Me.Rtb_Memo.Text)
             ' UBound of the split is the number of LF line breaks. Each one adds 2 to the size, so
-            ' "ab" LF "cd" counts 4 bytes + 1 * 2 = 6.
+            ' "ab" LF "cd" counts 5 bytes + 1 * 2 = 7.
             Dim arrList As String() = Split(Me.Rtb_Memo.Text, ControlChars.Lf)
             intMojiSize = intMojiSize + (UBound(arrList) * 2)
             '文字制限チェック
@@ -155,15 +155,15 @@ Public Class Form02
     '　　　：(INP)e     ：イベント
     '　備考：
     '------------------------------------------------------------------------------------------------------------
-    Private Sub RichTextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Rtb_Memo.KeyDown
+    Private Sub Rtb_Memo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Rtb_Memo.KeyDown
         ' KeyDown runs before the key changes the text, so the count below is the size before this
         ' keystroke.
-        Dim MaxCount As Integer
-        Dim strClipWork As System.Windows.Forms.IDataObject
+        Dim intSumMojiCnt As Integer
+        Dim objClipWork As System.Windows.Forms.IDataObject
         Dim intNowMojiCnt As Integer
         Dim intCliMojiCnt As Integer
         Try
-            strClipWork = System.Windows.Forms.Clipboard.GetDataObject()               'クリップボードに入っているデータを取り出す
+            objClipWork = System.Windows.Forms.Clipboard.GetDataObject()               'クリップボードに入っているデータを取り出す
             ' These keys return before any counting, so they are never blocked, even when the memo
             ' is at the limit.
             Select Case e.KeyCode
@@ -191,14 +191,14 @@ Public Class Form02
             'ctrlキー押下時のみ
             If e.Control = True Then
                 ' Only a paste adds the clipboard's text.
-                If e.KeyCode = Keys.V Then intCliMojiCnt = System.Text.Encoding.Default.GetByteCount(strClipWork.GetData(System.Windows.Forms.DataFormats.Text))
-                MaxCount = intNowMojiCnt + intCliMojiCnt
+                If e.KeyCode = Keys.V Then intCliMojiCnt = System.Text.Encoding.Default.GetByteCount(objClipWork.GetData(System.Windows.Forms.DataFormats.Text))
+                intSumMojiCnt = intNowMojiCnt + intCliMojiCnt
             Else
-                MaxCount = intNowMojiCnt
+                intSumMojiCnt = intNowMojiCnt
             End If
 
             '文字数が2250文字を超えた場合
-            If MaxCount > prMaxMoji Then
+            If intSumMojiCnt > prMaxMoji Then
                 Select Case e.KeyCode
                     Case Keys.Escape    ' エスケープキーの場合
                         Exit Sub
@@ -229,7 +229,7 @@ Public Class Form02
     '　　　：(INP)e     ：イベント
     '　備考：
     '------------------------------------------------------------------------------------------------------------
-    Private Sub RichTextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Rtb_Memo.TextChanged
+    Private Sub Rtb_Memo_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Rtb_Memo.TextChanged
         Dim intNowMojiCnt As Integer
         Dim bilder As System.Text.StringBuilder
         Dim work As Char

@@ -5,8 +5,8 @@ Partial Class Form03
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing AndAlso components03 IsNot Nothing Then
-            components03.Dispose()
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
         End If
         If prForm03_B IsNot Nothing Then prForm03_B.Dispose()
         prForm03_B = Nothing
@@ -22,7 +22,7 @@ Partial Class Form03
     Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
 
     'Required by the Windows Form Designer
-    Private components03 As System.ComponentModel.IContainer
+    Private components As System.ComponentModel.IContainer
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  

@@ -160,7 +160,7 @@ Public Class Form03
     '2007/05/30 背景設定後正常に終了しない件
     Private Sub Btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
         Try
-            Dim strStrSQL As String
+            Dim strSQL As String
             ' Tag is never Nothing here, because the designer's check of RadioButton1 already ran
             ' its handler and set "0".
             Select Case Me.Grp_Box.Tag.ToString
@@ -179,12 +179,12 @@ Public Class Form03
                 Case Else
                     grPara.StrBackGrfFileName = ""
             End Select
-            strStrSQL = String.Empty
+            strSQL = String.Empty
             'SQL生成処理（UPDATE文）
-            strStrSQL = prVcDb.Fnc_SQLUpdateUser(grPara.StrBackGrfFileName, grPara.StrUserId)
+            strSQL = prVcDb.Fnc_SQLUpdateUser(grPara.StrBackGrfFileName, grPara.StrUserId)
 
             'SQL実行処理（更新処理）
-            If prVcDb.Fnc_LD_Update(prVcDb.PpObjDbConnPara, strStrSQL) = True Then
+            If prVcDb.Fnc_LD_Update(prVcDb.PpObjDbConnPara, strSQL) = True Then
                 ' Only a successful update reaches Close. On failure the error message is shown
                 ' and the dialog stays open for another try.
                 prVcDb.Sub_LM_Message("A001", "", "")

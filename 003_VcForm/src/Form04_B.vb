@@ -13,25 +13,25 @@ Public Class Form04_B
     End Sub
     '======================================================================================================
     Sub Sub_UserUpdate(ByRef pObjDbConnPara As Cls.Lib_DB.grObjDbConn_Para, ByVal pObjPara As Class1.grParaSet)
-        Dim prCmd As System.Data.OleDb.OleDbCommand = pObjDbConnPara.OleConn.CreateCommand
+        Dim oleCmd As System.Data.OleDb.OleDbCommand = pObjDbConnPara.OleConn.CreateCommand
         '
-        prCmd.Connection = pObjDbConnPara.OleConn
+        oleCmd.Connection = pObjDbConnPara.OleConn
         ' OleDb needs the command to carry the connection's open transaction. This sits outside
         ' the Try, so a failure here reaches the caller unlogged.
-        prCmd.Transaction = pObjDbConnPara.OleConn.BeginTransaction
+        oleCmd.Transaction = pObjDbConnPara.OleConn.BeginTransaction
 
         Try
-            Dim com As String = prVcDb.Fnc_SQLUpdateUser(pObjPara)
+            Dim strSQL As String = prVcDb.Fnc_SQLUpdateUser(pObjPara)
 
-            If prVcDb.Fnc_LD_DbExecute(com, prCmd) Then
-                prCmd.Transaction.Commit()
-                prCmd.Dispose()
+            If prVcDb.Fnc_LD_DbExecute(strSQL, oleCmd) Then
+                oleCmd.Transaction.Commit()
+                oleCmd.Dispose()
                 ' Clearing the reference stops the Finally block disposing it again.
-                prCmd = Nothing
+                oleCmd = Nothing
             Else
-                prCmd.Transaction.Rollback()
-                prCmd.Dispose()
-                prCmd = Nothing
+                oleCmd.Transaction.Rollback()
+                oleCmd.Dispose()
+                oleCmd = Nothing
                 prVcDb.Sub_LM_Message("E004", "", "")
             End If
 
@@ -39,10 +39,10 @@ Public Class Form04_B
             ' An exception is logged, shows E004 like a false result, and rolls the update back.
             prVcDb.Sub_LF_LogOutPut(ex, "")
             prVcDb.Sub_LM_Message("E004", "", "")
-            If Not prCmd Is Nothing Then prCmd.Transaction.Rollback()
+            If Not oleCmd Is Nothing Then oleCmd.Transaction.Rollback()
         Finally
             ' The command is still set only when an exception skipped both branches.
-            If Not prCmd Is Nothing Then prCmd.Dispose() : prCmd = Nothing
+            If Not oleCmd Is Nothing Then oleCmd.Dispose() : oleCmd = Nothing
         End Try
     End Sub
     '======================================================================================================

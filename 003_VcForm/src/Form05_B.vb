@@ -238,12 +238,12 @@ Public Class Form05_B
     '                                               grcIntIO_ImportDeleteFlag :3 
     '*********************************************************************************
     Public Sub Sub_Inport01(ByVal pObjDbConnPara As Cls.Lib_DB.grObjDbConn_Para, ByVal pIntFlg As Integer)
-        Dim mDb As OleDb.OleDbCommand = pObjDbConnPara.OleConn.CreateCommand
+        Dim mCmd As OleDb.OleDbCommand = pObjDbConnPara.OleConn.CreateCommand
 
-        mDb.Connection = pObjDbConnPara.OleConn                                 'コネクション作る
+        mCmd.Connection = pObjDbConnPara.OleConn                                 'コネクション作る
         ' OleDb needs the pending transaction set on the command. All statements share it, so one
         ' failure undoes the whole import.
-        mDb.Transaction = pObjDbConnPara.OleConn.BeginTransaction()             'オブジェクトトランザクション開始
+        mCmd.Transaction = pObjDbConnPara.OleConn.BeginTransaction()             'オブジェクトトランザクション開始
 
         Try
             Dim strSql As String = ""
@@ -256,19 +256,19 @@ Public Class Form05_B
 
                 Case grcIntIO_MdbNoDeleteDataImport 'DBのデータを消さずにインポート
                     For intCnt = LBound(strDataAry) To UBound(strDataAry)
-                        mDb.CommandText = prVcDb.Fnc_SQLInportCalender(strDataAry(intCnt))
-                        mDb.ExecuteNonQuery()
+                        mCmd.CommandText = prVcDb.Fnc_SQLInportCalender(strDataAry(intCnt))
+                        mCmd.ExecuteNonQuery()
                     Next
 
                 Case grcIntIO_MdbCalendarDeleteImport 'DBのカレンダーのデータを消す
-                    mDb.CommandText = prVcDb.Fnc_LD_SQLDeleteWhere("DAT_CALENDER", "")
-                    mDb.ExecuteNonQuery()
+                    mCmd.CommandText = prVcDb.Fnc_LD_SQLDeleteWhere("DAT_CALENDER", "")
+                    mCmd.ExecuteNonQuery()
 
                 Case grcIntIO_MdbCalendarDeleteFlagDataImport 'フラグを立てたデータをDBから消す
                     ' This case and the one above only delete rows. Nothing from the file is
                     ' inserted.
-                    mDb.CommandText = prVcDb.Fnc_LD_SQLDeleteWhere("DAT_CALENDER", "FLG_DAT = 0")
-                    mDb.ExecuteNonQuery()
+                    mCmd.CommandText = prVcDb.Fnc_LD_SQLDeleteWhere("DAT_CALENDER", "FLG_DAT = 0")
+                    mCmd.ExecuteNonQuery()
 
                 Case grcIntIO_ImportDeleteFlag 'インポート時に”消す”フラグが立っているデータをコピーしない
                     For intCnt = LBound(strDataAry) To UBound(strDataAry)
@@ -276,24 +276,24 @@ Public Class Form05_B
                         ' writes. Rows are copied only when it is "0". A line with fewer than 15
                         ' fields throws here and rolls back the whole import.
                         If Split(strDataAry(intCnt), ",")(14) = "0" Then
-                            mDb.CommandText = prVcDb.Fnc_SQLInportCalender(strDataAry(intCnt))
-                            mDb.ExecuteNonQuery()
+                            mCmd.CommandText = prVcDb.Fnc_SQLInportCalender(strDataAry(intCnt))
+                            mCmd.ExecuteNonQuery()
                         End If
                     Next
 
             End Select
 
-            mDb.Transaction.Commit()  'コミット***********************
+            mCmd.Transaction.Commit()  'コミット***********************
 
         Catch ex As Exception
             ' Errors are logged and not rethrown, so the caller cannot tell a rolled-back import
             ' from a successful one.
-            mDb.Transaction.Rollback()                                                      'ロールバック 
+            mCmd.Transaction.Rollback()                                                      'ロールバック 
             prVcDb.Sub_LF_LogOutPut(ex, "")
         Finally
-            If mDb IsNot Nothing Then
-                mDb.Dispose()
-                mDb = Nothing
+            If mCmd IsNot Nothing Then
+                mCmd.Dispose()
+                mCmd = Nothing
             End If
         End Try
 
@@ -308,9 +308,9 @@ Public Class Form05_B
     '                                               grcIntIO_ImportDeleteFlag :3 
     '*********************************************************************************
     Public Sub Sub_Inport02(ByVal pObjDbConnPara As Cls.Lib_DB.grObjDbConn_Para, ByVal pIntFlg As Integer)
-        Dim mDb As OleDb.OleDbCommand = pObjDbConnPara.OleConn.CreateCommand
-        mDb.Connection = pObjDbConnPara.OleConn                                 'コネクション作る
-        mDb.Transaction = pObjDbConnPara.OleConn.BeginTransaction()             'オブジェクトトランザクション開始
+        Dim mCmd As OleDb.OleDbCommand = pObjDbConnPara.OleConn.CreateCommand
+        mCmd.Connection = pObjDbConnPara.OleConn                                 'コネクション作る
+        mCmd.Transaction = pObjDbConnPara.OleConn.BeginTransaction()             'オブジェクトトランザクション開始
 
         Try
             Dim strSql As String = ""
@@ -325,25 +325,25 @@ Public Class Form05_B
             If pIntFlg <> grcIntIO_MdbNoDeleteDataImport Then
                 strSql = String.Empty
                 strSql = prVcDb.Fnc_LD_SQLDeleteWhere("DAT_MEMO", "")
-                mDb.CommandText = strSql
-                mDb.ExecuteNonQuery()
+                mCmd.CommandText = strSql
+                mCmd.ExecuteNonQuery()
             End If
 
             'カレンダー拡張
             For intCnt = LBound(strDataAry) To UBound(strDataAry)
-                mDb.CommandText = prVcDb.Fnc_SQLInportMemo(strDataAry(intCnt))
-                mDb.ExecuteNonQuery()
+                mCmd.CommandText = prVcDb.Fnc_SQLInportMemo(strDataAry(intCnt))
+                mCmd.ExecuteNonQuery()
             Next
 
-            mDb.Transaction.Commit()  'コミット***********************
+            mCmd.Transaction.Commit()  'コミット***********************
 
         Catch ex As Exception
-            mDb.Transaction.Rollback()                                                      'ロールバック
+            mCmd.Transaction.Rollback()                                                      'ロールバック
             prVcDb.Sub_LF_LogOutPut(ex, "")
         Finally
-            If mDb IsNot Nothing Then
-                mDb.Dispose()
-                mDb = Nothing
+            If mCmd IsNot Nothing Then
+                mCmd.Dispose()
+                mCmd = Nothing
             End If
         End Try
 
@@ -360,7 +360,7 @@ Public Class Form05_B
         Try
             Dim strSql As String
             Dim strDate As String
-            Dim mListView As ListViewItem
+            Dim mLsvItem As ListViewItem
 
             mLsbListMemo = pLsbListMemo
 
@@ -378,25 +378,25 @@ Public Class Form05_B
                 strDate = prVcDb.Fnc_LD_NullToStrSQL(mDr("MONTH")) & "/" & prVcDb.Fnc_LD_NullToStrSQL(mDr("DATE"))
 
                 ' Image index 0 is used for every row.
-                mListView = New ListViewItem(strDate, 0)
-                mListView.SubItems.Add(prVcDb.Fnc_LD_NullToStrSQL(mDr("DATA_01")))
+                mLsvItem = New ListViewItem(strDate, 0)
+                mLsvItem.SubItems.Add(prVcDb.Fnc_LD_NullToStrSQL(mDr("DATA_01")))
                 ' Any value other than "0", including an empty one, is shown as deleted: checked,
                 ' gray and marked yes.
                 If prVcDb.Fnc_LD_NullToStrSQL(mDr("FLG_DEL")) = "0" Then
-                    mListView.Checked = False
-                    mListView.SubItems.Add(My.Resources.Lbl_No)
-                    mListView.BackColor = System.Drawing.Color.White
+                    mLsvItem.Checked = False
+                    mLsvItem.SubItems.Add(My.Resources.Lbl_No)
+                    mLsvItem.BackColor = System.Drawing.Color.White
                 Else
-                    mListView.Checked = True
-                    mListView.SubItems.Add(My.Resources.Lbl_Yes)
-                    mListView.BackColor = System.Drawing.Color.Gray
+                    mLsvItem.Checked = True
+                    mLsvItem.SubItems.Add(My.Resources.Lbl_Yes)
+                    mLsvItem.BackColor = System.Drawing.Color.Gray
                 End If
                 ' INDEX goes in the last column, after the date, DATA_01 and the delete mark.
-                mListView.SubItems.Add(prVcDb.Fnc_LD_NullToStrSQL(mDr("INDEX")))
-                mLsbListMemo.Items.AddRange(New System.Windows.Forms.ListViewItem() {mListView})
+                mLsvItem.SubItems.Add(prVcDb.Fnc_LD_NullToStrSQL(mDr("INDEX")))
+                mLsbListMemo.Items.AddRange(New System.Windows.Forms.ListViewItem() {mLsvItem})
 
 
-                mListView = Nothing
+                mLsvItem = Nothing
             End While
 
             mDr.Close()
