@@ -319,7 +319,7 @@ Public Class Form04
         Try
             Call prVcDb.Fnc_LB_NumInputPress(Txt_Tran, e, 3)
 
-            If e.KeyChar = Chr(13) Then
+            If e.KeyChar = ControlChars.Cr Then
                 Dim PpstrTag As String = Cmb_Tran.Tag.ToString
 
                 ' A typed value above 255 is stored as "001".

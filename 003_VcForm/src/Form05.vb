@@ -460,7 +460,7 @@ Public Class Form05
                         ' "23" means week 2, weekday code 3. The date shown is computed for the
                         ' year in CtlYMD1.TxtYYYY, so the same row reads differently when that
                         ' year changes.
-                        lStrYobi = prVcDb.Fnc_LB_GetWeekToDate(CInt(CtlYMD1.TxtYYYY.Text.ToString), CInt(lODR.Item("MONTH")), CInt(Microsoft.VisualBasic.Left(lStrFlugJkn, 1)), CInt(Microsoft.VisualBasic.Right(lStrFlugJkn, 1))).ToString() '曜日を初期化 
+                        lStrYobi = prVcDb.Fnc_LB_GetWeekToDate(CInt(CtlYMD1.TxtYYYY.Text), CInt(lODR.Item("MONTH")), CInt(Microsoft.VisualBasic.Left(lStrFlugJkn, 1)), CInt(Microsoft.VisualBasic.Right(lStrFlugJkn, 1))).ToString() '曜日を初期化 
                     Else
                         '曜日指定の1桁目から2桁目データが(00)以外の時の月日をセット
                         lStrYobi = prVcDb.Fnc_LD_NullToStrSQL(lODR.Item("MONTH")) & "/" & prVcDb.Fnc_LD_NullToStrSQL(lODR.Item("DATE"))
@@ -794,7 +794,7 @@ Public Class Form05
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rdb1.CheckedChanged
+    Private Sub Rdb1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rdb1.CheckedChanged
         ' Rdb1.CheckedChanged fires on both checking and unchecking, and the mode is set without
         ' testing Checked.
         Try
@@ -810,7 +810,7 @@ Public Class Form05
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rdb2.CheckedChanged
+    Private Sub Rdb2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rdb2.CheckedChanged
         Try
             Call Sub_RadioButtonChek(cRdbShyuShitei)
         Catch ex As Exception
@@ -996,7 +996,7 @@ Public Class Form05
                 Case Else
                     ' Dir returns an empty string when the file is absent. A missing calendar file
                     ' skips only the calendar step; the memo step below still runs.
-                    If Dir(prVcDb.Fnc_LF_GetAppDataPath(False) & "\DAT_CALENDER.txt") = "" Then
+                    If Dir(prVcDb.Fnc_LF_GetAppDataPath(False) & "\" & Form05_B.cStrFileName01) = "" Then
                         '選択されたフォルダにバックアップフォルダが見つかりません。表示しなおしてください。
                         Call prVcDb.Sub_LM_Message("VCE007", "", "")
                     Else
@@ -1004,25 +1004,25 @@ Public Class Form05
                             ' Update runs Sub_Inport01 with 2 and then 3. Tags 2 and 3 run it with
                             ' 1 before 0; tags 1 and 4 run only 0.
                             Case "5"
-                                Call prForm05_B.Sub_Inport01(prVcDb.PpObjDbConnPara, 2) 'SQL文を発行し前処理移行
-                                Call prForm05_B.Sub_Inport01(prVcDb.PpObjDbConnPara, 3) ' sql文を発行し削除処理移行
+                                Call prForm05_B.Sub_Inport01(prVcDb.PpObjDbConnPara, Form05_B.grcIntIO_MdbCalendarDeleteFlagDataImport) 'SQL文を発行し前処理移行
+                                Call prForm05_B.Sub_Inport01(prVcDb.PpObjDbConnPara, Form05_B.grcIntIO_ImportDeleteFlag) ' sql文を発行し削除処理移行
                             Case Else
                                 If Grp_InOut.Tag.ToString = "2" Or Grp_InOut.Tag.ToString = "3" Then
-                                    Call prForm05_B.Sub_Inport01(prVcDb.PpObjDbConnPara, 1) 'SQL文を発行し前処理移行
+                                    Call prForm05_B.Sub_Inport01(prVcDb.PpObjDbConnPara, Form05_B.grcIntIO_MdbCalendarDeleteImport) 'SQL文を発行し前処理移行
                                 End If
-                                Call prForm05_B.Sub_Inport01(prVcDb.PpObjDbConnPara, 0)
+                                Call prForm05_B.Sub_Inport01(prVcDb.PpObjDbConnPara, Form05_B.grcIntIO_MdbNoDeleteDataImport)
                         End Select
                     End If
 
-                    If Dir(prVcDb.Fnc_LF_GetAppDataPath(False) & "\DAT_MEMO.txt") = "" Then
+                    If Dir(prVcDb.Fnc_LF_GetAppDataPath(False) & "\" & Form05_B.cStrFileName02) = "" Then
                         '選択されたフォルダにバックアップフォルダが見つかりません。表示しなおしてください。
                         Call prVcDb.Sub_LM_Message("VCE008", "", "")
                     Else
                         'インポートの場合
                         If Grp_InOut.Tag.ToString = "2" Or Grp_InOut.Tag.ToString = "4" Then
-                            Call prForm05_B.Sub_Inport02(prVcDb.PpObjDbConnPara, 1) 'memoを更新を入れる
+                            Call prForm05_B.Sub_Inport02(prVcDb.PpObjDbConnPara, Form05_B.grcIntIO_MdbCalendarDeleteImport) 'memoを更新を入れる
                         Else
-                            Call prForm05_B.Sub_Inport02(prVcDb.PpObjDbConnPara, 0)  'memoを更新を入れない
+                            Call prForm05_B.Sub_Inport02(prVcDb.PpObjDbConnPara, Form05_B.grcIntIO_MdbNoDeleteDataImport)  'memoを更新を入れない
                         End If
                     End If
             End Select
@@ -1041,7 +1041,7 @@ Public Class Form05
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub RadioButton3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.Click
+    Private Sub RadioButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton3.Click
         Try
             Call Sub_RadioButtonChek(cRdbDataExport)
         Catch ex As Exception
@@ -1055,7 +1055,7 @@ Public Class Form05
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub RadioButton4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton4.Click
+    Private Sub RadioButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton4.Click
         Try
             Call Sub_RadioButtonChek(cRdbDataImport)
         Catch ex As Exception
@@ -1069,7 +1069,7 @@ Public Class Form05
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub RadioButton5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton5.Click
+    Private Sub RadioButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton5.Click
         Try
             Call Sub_RadioButtonChek(cRdbDataNoDeleteImport)
         Catch ex As Exception
@@ -1083,7 +1083,7 @@ Public Class Form05
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub RadioButton6_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton6.Click
+    Private Sub RadioButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton6.Click
         Try
             Call Sub_RadioButtonChek(cRdbDataAllDeleteImport)
         Catch ex As Exception
@@ -1097,7 +1097,7 @@ Public Class Form05
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub RadioButton7_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton7.Click
+    Private Sub RadioButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton7.Click
         Try
             Call Sub_RadioButtonChek(cRdbDataCalendarDeleteImport)
         Catch ex As Exception
@@ -1111,7 +1111,7 @@ Public Class Form05
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub RadioButton8_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton8.Click
+    Private Sub RadioButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton8.Click
         Try
             Call Sub_RadioButtonChek(cRdbDataMemoDeleteImport)
         Catch ex As Exception
@@ -1119,7 +1119,7 @@ Public Class Form05
         End Try
     End Sub
 
-    Private Sub RadioButton9_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton9.Click
+    Private Sub RadioButton9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton9.Click
         Try
             Call Sub_RadioButtonChek(cRdbDataUpdateImport)
         Catch ex As Exception
