@@ -14,7 +14,7 @@ Module Mdl_Main
     Public grObjCalendarIndex   As Array
     Private prStrProcName       As String
 
-    Private prLib_File      As New Cls.Lib_DB
+    Private prLib_DB        As New Cls.Lib_DB
 
     Public Sub Main(ByVal CmdArgs() As String)
         Dim L_Boo_ChkStat   As Boolean
@@ -31,17 +31,17 @@ Module Mdl_Main
                     ' Only the last argument is used after this loop, but every argument must be
                     ' non-empty and contain a pipe, for example "Title|Data.mdb".
                     If L_Str_TmpArg = "" Or InStr(L_Str_TmpArg, "|") = 0 Then
-                        prLib_File.Sub_LF_LogOutPut(Nothing, L_Str_TmpArg & " :Nothing DBName or Pass Command")
+                        prLib_DB.Sub_LF_LogOutPut(Nothing, L_Str_TmpArg & " :Nothing DBName or Pass Command")
                         Exit Sub
                     End If
                 Next
             Else
-                prLib_File.Sub_LF_LogOutPut(Nothing, L_Str_TmpArg & " :Nothing DBName And Pass Command")
+                prLib_DB.Sub_LF_LogOutPut(Nothing, L_Str_TmpArg & " :Nothing DBName And Pass Command")
                 Exit Sub
             End If
 
             'ﾀｲﾄﾙ設定
-            prLib_File.grStrApricationName = Split(L_Str_TmpArg, "|")(0)
+            prLib_DB.grStrApricationName = Split(L_Str_TmpArg, "|")(0)
             ' With "Title|Data.mdb" this gives "Data.mdb". Any text after a second pipe is
             ' ignored.
             L_Str_DbName = Split(L_Str_TmpArg, "|")(1)
@@ -55,8 +55,8 @@ Module Mdl_Main
             End If
 
             'MDBｺﾝﾊﾞｰﾄ
-            prLib_File.Fnc_LD_DbConnLD(L_Obj_DbPara, True)
-            prLib_File.Fnc_LD_DbConnDispose(L_Obj_DbPara)
+            prLib_DB.Fnc_LD_DbConnLD(L_Obj_DbPara, True)
+            prLib_DB.Fnc_LD_DbConnDispose(L_Obj_DbPara)
             ' The source file is compacted only after the connection opened above has been
             ' disposed, because compaction needs the file closed.
             Thread.Sleep(1000)
@@ -64,7 +64,7 @@ Module Mdl_Main
 
             L_Boo_ChkStat = Fnc_LD_DbOptimize(L_Obj_DbPara, L_Str_DbName)
         Catch ex As Exception
-            prLib_File.Sub_LF_LogOutPut(ex, "")
+            prLib_DB.Sub_LF_LogOutPut(ex, "")
         Finally
             ' The Exit Sub paths above also pass through here, so missing or malformed arguments
             ' also give exit code 100.
@@ -85,7 +85,7 @@ Module Mdl_Main
         Try
             Fnc_LD_DbOptimize = False
 
-            L_Str_SrcPath = prLib_File.Fnc_LF_GetAppDataPath(False)
+            L_Str_SrcPath = prLib_DB.Fnc_LF_GetAppDataPath(False)
             L_Str_SrcDbName = L_Str_SrcPath & "\" & pStrDbName
             ' This is a fixed name in the same folder. Compaction fails if this file already
             ' exists.
@@ -112,7 +112,7 @@ Module Mdl_Main
             Fnc_LD_DbOptimize = True
 
         Catch ex As Exception
-            prLib_File.Sub_LF_LogOutPut(ex, "")
+            prLib_DB.Sub_LF_LogOutPut(ex, "")
         End Try
 
 MDB_NG:
@@ -128,14 +128,13 @@ MDB_NG:
             '32bit(Jet4.0)
             L_Obj_DbEng = New JetEngineClass
 
-            Dim oldName As String = pStrOldDb  '現在のデータベース
-            Dim newName As String = pStrNewDb  '新しく作成するデータベース
-            L_Obj_DbEng.CompactDatabase(oldName, newName)
+            '現在のデータベースから新しく作成するデータベースへ
+            L_Obj_DbEng.CompactDatabase(pStrOldDb, pStrNewDb)
 
             Fnc_LD_DbOptimize32 = True
 
         Catch ex As Exception
-            prLib_File.Sub_LF_LogOutPut(ex, "")
+            prLib_DB.Sub_LF_LogOutPut(ex, "")
         Finally
             'ワーキングセットの開放
             If L_Obj_DbEng Is Nothing = False Then
@@ -153,17 +152,16 @@ MDB_NG:
         Dim L_Obj_DbEng As DAO._DBEngine = Nothing
 
         Try
-            ' Nothing converts to False here.
-            Fnc_LD_DbOptimize64 = Nothing
+            Fnc_LD_DbOptimize64 = False
 
             '64bitOS
             L_Obj_DbEng = New DAO.DBEngineClass
             ' This fixes the locale of the new file and writes it in the version 12 format.
-            L_Obj_DbEng.CompactDatabase(pStrOldDb, pStrNewDb, ";LANGID=" & "0x0411" & ";CP=" & CStr(932) & ";COUNTRY=" & CStr(0), DAO.DatabaseTypeEnum.dbVersion120)
+            L_Obj_DbEng.CompactDatabase(pStrOldDb, pStrNewDb, ";LANGID=0x0411;CP=932;COUNTRY=0", DAO.DatabaseTypeEnum.dbVersion120)
 
             Fnc_LD_DbOptimize64 = True
         Catch ex As Exception
-            prLib_File.Sub_LF_LogOutPut(ex, "")
+            prLib_DB.Sub_LF_LogOutPut(ex, "")
         Finally
             'ワーキングセットの開放
             If L_Obj_DbEng Is Nothing = False Then
