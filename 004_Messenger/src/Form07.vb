@@ -63,7 +63,7 @@ Public Class Form07
         ' Elements 0 and 1 hold the application name and opacity, so indexes start at 2; with only
         ' two elements both tabs stay empty.
         For MyLoopInt = 2 To UBound(grObjCalendarIndex)
-            Call Sub_PreView(CInt(grObjCalendarIndex.GetValue((MyLoopInt))))
+            Call Sub_PreView(CInt(grObjCalendarIndex.GetValue(MyLoopInt)))
         Next
 
         TabControl1.Refresh()

@@ -7,7 +7,7 @@ Module Mdl_Main
 
     Private prStrProcName As String                                 'プロセス名
 
-    Private ObjForm1 As Form07 = New Form07
+    Private prObjForm07 As Form07 = New Form07
 
 #End Region
 
@@ -48,24 +48,24 @@ Module Mdl_Main
 
                 ' Reached only when no other process has this name. Element 1 maps to opacity,
                 ' e.g. 132 / 2.64 = 50, giving 0.50 + 0.18 = 0.68; 0 gives the minimum 0.18.
-                ObjForm1.Opacity = CDbl(Format(CInt(grObjCalendarIndex(1)) / 2.64, "0")) / 100 + 0.18
-                ObjForm1.Location = New System.Drawing.Point( _
+                prObjForm07.Opacity = CDbl(Format(CInt(grObjCalendarIndex(1)) / 2.64, "0")) / 100 + 0.18
+                prObjForm07.Location = New System.Drawing.Point( _
                                         System.Windows.Forms.SystemInformation.WorkingArea.Width - 436 _
                                        , System.Windows.Forms.SystemInformation.WorkingArea.Height - 230)
 
-                If ObjForm1.WindowState <> FormWindowState.Minimized Then
+                If prObjForm07.WindowState <> FormWindowState.Minimized Then
 
 
                     ' The form disposes this Lib_DB when it closes.
-                    ObjForm1.frLib_DB(ObjLib_DB)
+                    prObjForm07.frLib_DB(ObjLib_DB)
 
-                    ObjForm1.ShowDialog()
+                    prObjForm07.ShowDialog()
 
                 End If
 
             End If
 
-            ObjForm1.Refresh()
+            prObjForm07.Refresh()
 
         Catch ex As Exception
             Call ObjLib_DB.Sub_LF_LogOutPut(ex, "")
