@@ -326,7 +326,7 @@ Public Class Form01_B
                 ' From the 28th on, tomorrow can fall in next month, so next month's rows are read
                 ' too. The date check in Sub_GetOshirase drops any that are not today or tomorrow.
                 If Now.Day >= 28 Then
-                    oleReader = Fnc_SelectLbl(pObjDbConnPara, 1, Now.AddMonths(1).Month.ToString)
+                    oleReader = Fnc_SelectLbl(pObjDbConnPara, 1, Format(Now.AddMonths(1), "MM"))
                     While oleReader.Read()
                         DteDate = Fnc_GetCalendarToDate(oleReader, pStrYYYY)
                         ' When pStrArerm is "0", a row dated tomorrow is skipped and only a date
